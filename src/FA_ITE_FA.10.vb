@@ -1,0 +1,46 @@
+Imports CustomClass.CustomModule
+
+Partial Public Class FA_ITE_FA
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Values run from 0 in declaration order, so inserting or reordering members shifts every
+    ''' later value.
+    ''' </summary>
+    Enum CTRL_KEYPRESS
+        T_ID
+        T_PRI_COD
+        T_ITE
+        T_ITE_GRO
+        T_UOM
+
+        T_UOM_DET
+        T_UOM_ASS_DET
+        T_VEN
+        T_ASSET
+        T_SALE
+
+        T_SALE_RET
+        T_COGS
+        T_AC1
+        T_AC2
+        T_AC3
+
+        T_AC4
+        T_AC5
+        T_ADJ
+        T_IU
+        T_LOC
+
+        T_CUR
+        T_ITE_OTL
+        T_UR
+        T_DD
+        ''' <summary>
+        ''' These share names with the text boxes above but are enum values, not control references.
+        ''' </summary>
+        T_AD
+
+        T_DE
+    End Enum
+End Class

@@ -1,0 +1,55 @@
+Partial Class FA_ITE_FA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV6 As CustomClass.CustomDataGridView
+    Friend WithEvents B_LOC As Button
+    Friend WithEvents T_LOC As TextBox
+    Friend WithEvents K_SCT As System.Windows.Forms.CheckBox
+    Friend WithEvents K_WHT As System.Windows.Forms.CheckBox
+    Friend WithEvents K_VAT As System.Windows.Forms.CheckBox
+    Friend WithEvents M_COPY_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents M_COPY_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents P_PIC As System.Windows.Forms.PictureBox
+    Friend WithEvents CTMS As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CTMS_ATTACH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTMS_REMOVE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_IC As System.Windows.Forms.Button
+    Friend WithEvents L_IC As System.Windows.Forms.Label
+    Friend WithEvents T_IC As System.Windows.Forms.TextBox
+    Public WithEvents M_NEW As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents M_SAVE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents M_DELETE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MS_CLOSE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents T_ID As System.Windows.Forms.TextBox
+    Public WithEvents T_NAME_EN As System.Windows.Forms.TextBox
+    Public WithEvents M_IMPORT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents M_EXPORT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents M_ATTACH As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents T_UOM As System.Windows.Forms.TextBox
+    Public WithEvents M_COPY As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents TC As System.Windows.Forms.TabControl
+    Public WithEvents TP1 As System.Windows.Forms.TabPage
+    Public WithEvents TP11 As System.Windows.Forms.TabPage
+    Friend WithEvents TT As System.Windows.Forms.ToolTip
+    Friend WithEvents CTMS_OPEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents C_PREFIX As System.Windows.Forms.ComboBox
+    Friend WithEvents T_IC_NAME As System.Windows.Forms.TextBox
+    Public WithEvents M_KEY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents T_DE_NAME As System.Windows.Forms.TextBox
+    Friend WithEvents L_DE As System.Windows.Forms.Label
+    Friend WithEvents B_DE As System.Windows.Forms.Button
+    Friend WithEvents T_DE As System.Windows.Forms.TextBox
+    Friend WithEvents T_AD_NAME As System.Windows.Forms.TextBox
+    Friend WithEvents L_AD As System.Windows.Forms.Label
+    Friend WithEvents B_AD As System.Windows.Forms.Button
+    Friend WithEvents T_AD As System.Windows.Forms.TextBox
+    Friend WithEvents K_USED As System.Windows.Forms.CheckBox
+    Friend WithEvents L_SERIAL As System.Windows.Forms.Label
+    Friend WithEvents L_EXPIRY As System.Windows.Forms.Label
+    Friend WithEvents T_SERIAL As System.Windows.Forms.TextBox
+    Friend WithEvents L_LOCATION As System.Windows.Forms.Label
+    Friend WithEvents T_PO As System.Windows.Forms.TextBox
+    Friend WithEvents L_PO As System.Windows.Forms.Label
+    Friend WithEvents T_LOCATION As System.Windows.Forms.TextBox
+    Friend WithEvents D_EXPIRY As System.Windows.Forms.DateTimePicker
+End Class
