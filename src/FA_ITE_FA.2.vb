@@ -38,7 +38,7 @@ Partial Public Class FA_ITE_FA
                 P_DEC_AMT = _Dec.Tables(0)(0).Item("int_amt")
             End If
             '=================================End Decimal=================================
-            Da = MySqlDataAdapter({"ame_mt_acc_set", "ame_mt_ite_uom", "ame_mt_ite_ass", "ame_mt_ite_pri", "ame_mt_ite_pri_his", "ame_mt_ite_gro_addon"}, "MT_ITE", {}, Ds)
+            Da = CustomClass.CustomModule.MySqlDataAdapter({"ame_mt_acc_set", "ame_mt_ite_uom", "ame_mt_ite_ass", "ame_mt_ite_pri", "ame_mt_ite_pri_his", "ame_mt_ite_gro_addon"}, "MT_ITE", {}, Ds)
             TableName = "ame_mt_ite T1 LEFT JOIN ame_mt_ite_fa T2 ON T1.var_id = T2.var_id"
             OrderBy = "T1.var_id"
             ' The 24 expressions are in the same order as the 24 controls in Ctr, so add or move a
@@ -102,6 +102,17 @@ Partial Public Class FA_ITE_FA
         Cmb.Text = CurText
         Cmb.SelectAll()
     End Sub
+    ''' <summary>
+    ''' Applies a general-setup row to the field that its Type names: column 1 holds the code and
+    ''' column 2 the name, as in the group form's M_NEW.
+    ''' </summary>
+    Public Sub SET_GEN_RUN(ByVal r As DataRow)
+        Select Case r("Type")
+            Case "IC"
+                T_IC.Text = r(1)
+                T_IC_NAME.Text = r(2)
+        End Select
+    End Sub
     Public Sub MyEnable(ByVal B As Boolean)
         ' T_ID is left out, so the ID stays editable for looking up an asset.
         EnableCtrl(B, C_PREFIX, T_NAME_EN, T_NAME_KH, T_ORDER_PT, T_ORDER_QTY, T_DESC_PUR, T_DESC_SAL, T_DESC, T_ITE_GRO, T_UOM, T_ITEM_CODE, T_BARCODE, T_VEN, T_IC, T_LOC, K_INC, B_ITE_GRO, B_UOM, B_VEN, B_IC, B_SEARCH, B_SEARCH1, B_LOC, C_LIST1, C_LIST2, C_STATUS, C_RANGE, C_RANGE1, DGV4, K_VAT, K_WHT, K_SCT, P_PIC, T_AD, B_AD, T_DE, B_DE, T_LOCATION, T_PO, T_SERIAL, D_EXPIRY, K_USED)
@@ -134,6 +145,20 @@ Partial Public Class FA_ITE_FA
             ' The prefix of an existing asset is locked.
             C_PREFIX.Enabled = False
             M_SAVE.Tag = "SAVE"
+            ' Table 2 holds the asset's account links, which refill the boxes cleared above.
+            For Each dr As DataRow In _Tab.Tables(2).Rows
+                Select Case dr("var_type")
+                    Case "IC"
+                        T_IC.Text = dr("var_accid")
+                        T_IC_NAME.Text = dr("var_name")
+                    Case "FA_ACCU_DEPRE"
+                        T_AD.Text = dr("var_accid")
+                        T_AD_NAME.Text = dr("var_name")
+                    Case "FA_DEPRE_EXP"
+                        T_DE.Text = dr("var_accid")
+                        T_DE_NAME.Text = dr("var_name")
+                End Select
+            Next
             _Tab.Tables(1).Rows.Cast(Of DataRow).ToList.ForEach(Sub(dtr)
                                                                     '=================================== Set Format Date ===================================
                                                                     dtr.Item("dat_created") = MyFormatDateTime(dtr.Item("dat_created"))

@@ -81,7 +81,7 @@ Partial Public Class FA_ITE_FA
 
                         Dim Dgv As DataGridView = F.DGV
                         Dim Cll As DataGridViewCell = (From ro As DataGridViewRow In Dgv.Rows.Cast(Of DataGridViewRow)
-                                                       Where ro.Cells("EntryNo").Value = Row.Cells("E_N_O").Value
+                                                       Where ro.Cells("Entry No").Value = Row.Cells("E_N_O").Value
                                                        Select ro.Cells("Entry No")).FirstOrDefault
                         If Not IsNothing(Cll) Then
                             Dgv.CurrentCell = Cll
@@ -106,7 +106,7 @@ Partial Public Class FA_ITE_FA
 
                         Dim Dgv As DataGridView = F.DGV
                         Dim Cll As DataGridViewCell = (From ro As DataGridViewRow In Dgv.Rows.Cast(Of DataGridViewRow)
-                                                       Where ro.Cells("EntryNo").Value = Row.Cells("E_N_O").Value
+                                                       Where ro.Cells("Entry No").Value = Row.Cells("E_N_O").Value
                                                        Select ro.Cells("Entry No")).FirstOrDefault
                         If Not IsNothing(Cll) Then
                             Dgv.CurrentCell = Cll
@@ -302,7 +302,7 @@ Partial Public Class FA_ITE_FA
                         .MdiParent = CustomClass.CustomModule.F
                         .Show()
                         .WindowState = FormWindowState.Normal
-                        ARR_INDEX(24) = INDEX_NUM("ame_ic_tf", Row.Cells("Entry No").Value, "")
+                        ARR_INDEX(24) = INDEX_NUM("ame_ic_iu", Row.Cells("Entry No").Value, "")
                         .B_N.PerformClick()
 
                         Dim Dgv As DataGridView = F.DGV
@@ -326,7 +326,7 @@ Partial Public Class FA_ITE_FA
                         .MdiParent = CustomClass.CustomModule.F
                         .Show()
                         .WindowState = FormWindowState.Normal
-                        ARR_INDEX(25) = INDEX_NUM("ame_ic_iu", Row.Cells("Entry No").Value, "")
+                        ARR_INDEX(25) = INDEX_NUM("ame_ic_icuom", Row.Cells("Entry No").Value, "")
                         .B_N.PerformClick()
 
                         Dim Dgv As DataGridView = F.DGV

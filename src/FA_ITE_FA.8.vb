@@ -368,21 +368,21 @@ Partial Public Class FA_ITE_FA
     Public Sub Temp_Form_Closing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
 
         Select Case CTRL
-            Case CTRL_KEYPRESS.ID
+            Case CTRL_KEYPRESS.T_ID
                 T_ID.Focus()
-            Case CTRL_KEYPRESS.ITE_GRO
+            Case CTRL_KEYPRESS.T_ITE_GRO
                 T_ITE_GRO.Focus()
-            Case CTRL_KEYPRESS.UOM
+            Case CTRL_KEYPRESS.T_UOM
                 T_UOM.Focus()
-            Case CTRL_KEYPRESS.VEN
+            Case CTRL_KEYPRESS.T_VEN
                 T_VEN.Focus()
-            Case CTRL_KEYPRESS.IC
+            Case CTRL_KEYPRESS.T_ASSET
                 T_IC.Focus()
-            Case CTRL_KEYPRESS.AD
+            Case CTRL_KEYPRESS.T_AD
                 T_AD.Focus()
-            Case CTRL_KEYPRESS.DE
+            Case CTRL_KEYPRESS.T_DE
                 T_DE.Focus()
-            Case CTRL_KEYPRESS.LOC
+            Case CTRL_KEYPRESS.T_LOC
                 T_LOC.Focus()
             Case Else
                 ' Otherwise focus goes to the first control of the current tab.

@@ -14,13 +14,13 @@ Partial Public Class FA_ITE_FA
             ' CTRL records which field opened the lookup, so it decides where the selected row's
             ' values go.
             Select Case CTRL
-                Case CTRL_KEYPRESS.Item_ID
+                Case CTRL_KEYPRESS.T_ID
                     ' The value for the chosen item ID is stored before B_N's click handler runs,
                     ' so that handler can read it.
                     ARR_INDEX(45) = INDEX_NUM("ame_mt_ite_fa", CStr(r.Cells(0).Value), "")
                     B_N.PerformClick()
                     F.Close()
-                Case CTRL_KEYPRESS.Item_Group_ID
+                Case CTRL_KEYPRESS.T_ITE_GRO
                     T_ITE_GRO.Text = r.Cells(0).Value
                     C_PREFIX.SelectedValue = NullOK(r.Cells("Prefix Number").Value)
                     ' The account fields are cleared first. Otherwise a group with no account set
@@ -50,36 +50,36 @@ Partial Public Class FA_ITE_FA
                                 T_DE_NAME.Text = row("var_name")
                         End Select
                     Next
-                Case CTRL_KEYPRESS.UOM_ID
+                Case CTRL_KEYPRESS.T_UOM
                     T_UOM.Text = r.Cells(0).Value
-                Case CTRL_KEYPRESS.Vendor_ID
+                Case CTRL_KEYPRESS.T_VEN
                     T_VEN.Text = r.Cells(0).Value
-                Case CTRL_KEYPRESS.IC
+                Case CTRL_KEYPRESS.T_ASSET
                     T_IC.Text = r.Cells(0).Value
                     T_IC_NAME.Text = NullOK(r.Cells(1).Value)
-                Case CTRL_KEYPRESS.AD
+                Case CTRL_KEYPRESS.T_AD
                     T_AD.Text = r.Cells(0).Value
                     T_AD_NAME.Text = NullOK(r.Cells(1).Value)
-                Case CTRL_KEYPRESS.DE
+                Case CTRL_KEYPRESS.T_DE
                     T_DE.Text = r.Cells(0).Value
                     T_DE_NAME.Text = NullOK(r.Cells(1).Value)
-                Case CTRL_KEYPRESS.Location
+                Case CTRL_KEYPRESS.T_LOC
                     T_LOC.Text = r.Cells(0).Value
-                Case CTRL_KEYPRESS.Assembly_UOM_Code
+                Case CTRL_KEYPRESS.T_UOM_ASS_DET
                     ' The grid being edited is taken as the first control on the selected tab, and
                     ' the target row is the current cell's row.
                     Dim grid As CustomDataGridView = TryCast(TC.SelectedTab.Controls(0), CustomDataGridView)
                     Dim rw As DataGridViewRow = grid.Rows(grid.CurrentCell.RowIndex)
                     rw.Cells("Assembly UOM Code").Value = r.Cells(0).Value
-                Case CTRL_KEYPRESS.UOM
+                Case CTRL_KEYPRESS.T_UOM_DET
                     Dim grid As CustomDataGridView = TryCast(TC.SelectedTab.Controls(0), CustomDataGridView)
                     Dim rw As DataGridViewRow = grid.Rows(grid.CurrentCell.RowIndex)
                     rw.Cells("UOM Code").Value = r.Cells(0).Value
-                Case CTRL_KEYPRESS.Currency_Code
+                Case CTRL_KEYPRESS.T_CUR
                     Dim grid As CustomDataGridView = TryCast(TC.SelectedTab.Controls(0), CustomDataGridView)
                     Dim rw As DataGridViewRow = grid.Rows(grid.CurrentCell.RowIndex)
                     rw.Cells("Currency Code").Value = r.Cells(0).Value
-                Case CTRL_KEYPRESS.Price_Code
+                Case CTRL_KEYPRESS.T_PRI_COD
                     Dim grid As CustomDataGridView = TryCast(TC.SelectedTab.Controls(0), CustomDataGridView)
                     Dim rw As DataGridViewRow = grid.Rows(grid.CurrentCell.RowIndex)
                     rw.Cells("Price Code").Value = r.Cells(0).Value
@@ -99,7 +99,7 @@ Partial Public Class FA_ITE_FA
                         rw.Cells("UOM Code").Value = rw1.Cells("UOM Code").Value
                         rw.Cells("Currency Code").Value = rw1.Cells("Currency Code").Value
                     End If
-                Case CTRL_KEYPRESS.Item_Assem_BOM
+                Case CTRL_KEYPRESS.T_ITE
                     Dim grid As CustomDataGridView = TryCast(TC.SelectedTab.Controls(0), CustomDataGridView)
                     Dim rw As DataGridViewRow = grid.Rows(grid.CurrentCell.RowIndex)
                     rw.Cells("Item ID").Value = r.Cells(0).Value

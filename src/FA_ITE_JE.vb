@@ -25,7 +25,7 @@ Partial Public Class FA_ITE_JE
 
         DGV4.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c) c.SortMode = DataGridViewColumnSortMode.Programmatic)
         Dim m_Year As Integer = Now.Year
-        A_MDA = MySqlDataAdapter(New String() {"ame_gl_je_det"}, "FA_JE", New String() {}, A_DTS)
+        A_MDA = CustomClass.CustomModule.MySqlDataAdapter(New String() {"ame_gl_je_det"}, "FA_JE", New String() {}, A_DTS)
 
         AddHandler M_SAVE.Click, AddressOf SAVE_Click
         AddHandler M_CLOSE.Click, AddressOf SAVE_Click

@@ -1,0 +1,106 @@
+Imports CustomClass
+Imports MySql.Data.MySqlClient
+
+''' <summary>The test database, its data, and the answers to modal windows.</summary>
+Public Module TestSupport
+    Public Const Connection As String = "Server=localhost;Database=fa_test;Uid=fa;Pwd=fa;SslMode=None;AllowPublicKeyRetrieval=true"
+    ''' <summary>The texts of the message boxes answered since the last Reset.</summary>
+    Public Messages As New List(Of String)
+    Private ReadOnly Handlers As New Queue(Of Action(Of Form))
+    Private WithEvents Ticker As Timer
+    Private TickerThread As Threading.Thread
+
+    ''' <summary>Points the program at the test database as ADMIN and empties the data that tests insert.</summary>
+    Public Sub Reset()
+        CustomModule.ConnectionString = Connection
+        CustomModule.UID = "ADMIN"
+        Messages.Clear()
+        Handlers.Clear()
+        For Each T As String In {"ame_mt_ite", "ame_mt_ite_fa", "ame_mt_ite_fa_sd", "ame_mt_ite_uom", "ame_mt_ite_gro", "ame_mt_acc_set", "ame_mt_acc", "ame_mt_uom", "ame_mt_ven", "ame_mt_loc",
+                                 "ame_gl_je", "ame_gl_je_det", "ame_sys_opt_field", "ame_sys_opt_value", "ame_ap_po_det", "ame_ap_po", "ame_ap_in_det", "ame_ap_in", "ame_ic_tf_det", "ame_ic_tf"}
+            Sql("DELETE FROM " & T)
+        Next
+        Sql("DELETE FROM ame_sys_user_right WHERE var_userid <> 'ADMIN'")
+        Sql("UPDATE ame_sys_prefix SET int_next = 1")
+    End Sub
+
+    Public Sub Sql(Text As String, ParamArray Values() As Object)
+        Using Cn As New MySqlConnection(Connection), Cmd As New MySqlCommand(Text, Cn)
+            For I As Integer = 0 To Values.Length - 1
+                Cmd.Parameters.AddWithValue("@p" & I, Values(I))
+            Next
+            Cn.Open()
+            Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Scalar(Text As String, ParamArray Values() As Object) As Object
+        Using Cn As New MySqlConnection(Connection), Cmd As New MySqlCommand(Text, Cn)
+            For I As Integer = 0 To Values.Length - 1
+                Cmd.Parameters.AddWithValue("@p" & I, Values(I))
+            Next
+            Cn.Open()
+            Return Cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Master data the windows look up: accounts, a unit, a vendor, a location.</summary>
+    Public Sub MasterData()
+        For Each A As String In {"1500", "1600", "6100"}
+            Sql("INSERT INTO ame_mt_acc (var_id, var_name) VALUES (@p0, @p1)", A, "Account " & A)
+        Next
+        Sql("INSERT INTO ame_mt_acc (var_id, var_name, tin_inactive) VALUES ('9999', 'Closed', 1)")
+        Sql("INSERT INTO ame_mt_uom (var_id, var_name) VALUES ('EA', 'Each')")
+        Sql("INSERT INTO ame_mt_uom (var_id, var_name, tin_inactive) VALUES ('OLD', 'Old unit', 1)")
+        Sql("INSERT INTO ame_mt_ven (var_id, var_name) VALUES ('V1', 'Vendor One')")
+        Sql("INSERT INTO ame_mt_loc (var_id, var_name) VALUES ('L1', 'Head office')")
+    End Sub
+
+    ''' <summary>Queues answers for the next modal windows, in order; each gets the window.</summary>
+    Public Sub OnModal(ParamArray Answers() As Action(Of Form))
+        For Each A In Answers
+            Handlers.Enqueue(A)
+        Next
+        If Ticker Is Nothing OrElse TickerThread IsNot Threading.Thread.CurrentThread Then
+            Ticker = New Timer With {.Interval = 50}
+            TickerThread = Threading.Thread.CurrentThread
+            Ticker.Start()
+        End If
+    End Sub
+
+    ''' <summary>An answer that records a message box's text and closes it with the reply.</summary>
+    Public Function Reply(Result As DialogResult) As Action(Of Form)
+        Return Sub(Frm)
+                   Messages.Add(MessageText(Frm))
+                   Frm.DialogResult = Result
+               End Sub
+    End Function
+
+    ''' <summary>An answer for a look-up DIALOG: picks the row whose first cell is Code and presses OK.</summary>
+    Public Function Pick(Code As String) As Action(Of Form)
+        Return Sub(Frm)
+                   Dim Dgv As DataGridView = CType(Frm, DIALOG).dgv
+                   Dim Row = Dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = Code)
+                   Dgv.ClearSelection()
+                   Row.Selected = True
+                   Frm.DialogResult = DialogResult.OK
+               End Sub
+    End Function
+
+    Public Function MessageText(Frm As Form) As String
+        Dim Fld = Frm.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(Fld Is Nothing, Frm.Text, CStr(Fld.GetValue(Frm)))
+    End Function
+
+    Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
+        Dim Modal As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None)
+        If Modal Is Nothing Then Exit Sub
+        If Handlers.Count > 0 Then
+            Handlers.Dequeue()(Modal)
+        Else
+            ' Nothing expected this window: note it and close it, so a test never hangs.
+            Messages.Add("UNEXPECTED: " & MessageText(Modal))
+            Modal.DialogResult = DialogResult.Cancel
+        End If
+    End Sub
+End Module
