@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# ./run.sh test  - builds and runs the tests against the database fa_test (created anew from db/)
+# ./run.sh test [xunit options] - builds and runs the tests against the database fa_test, or the one
+#                                 FA_TEST_DB names (created anew from db/)
 # ./run.sh start - creates the database fa from db/ when it is missing, builds and starts the program
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -9,7 +10,7 @@ if ! mysqladmin ping --silent 2>/dev/null; then
   (service mariadb start || (mysqld_safe >/dev/null 2>&1 &)) >/dev/null 2>&1 || true
   for i in $(seq 1 30); do mysqladmin ping --silent 2>/dev/null && break; sleep 1; done
 fi
-mysql -e "CREATE USER IF NOT EXISTS 'fa'@'localhost' IDENTIFIED BY 'fa'; GRANT ALL ON fa.* TO 'fa'@'localhost'; GRANT ALL ON fa_test.* TO 'fa'@'localhost';"
+mysql -e "CREATE USER IF NOT EXISTS 'fa'@'localhost' IDENTIFIED BY 'fa'; GRANT ALL ON fa.* TO 'fa'@'localhost'; GRANT ALL ON \`fa\_%\`.* TO 'fa'@'localhost';"
 
 load_db() { # $1 database
   mysql -e "DROP DATABASE IF EXISTS $1; CREATE DATABASE $1 CHARACTER SET utf8mb4"
@@ -29,6 +30,7 @@ if [ "$MODE" = start ]; then
   mysql -e "USE fa" 2>/dev/null || load_db fa
   exec mono Main/bin/Release/Main.exe
 else
-  load_db fa_test
+  export FA_TEST_DB="${FA_TEST_DB:-fa_test}"
+  load_db "$FA_TEST_DB"
   mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}"
 fi

@@ -14,6 +14,7 @@ Public Class MainWindow
         MainMenuStrip = Menu
         IsMdiContainer = True
         Text = CustomClass.CustomModule.AppMsg
+        Size = New Size(1200, 850)
         WindowState = FormWindowState.Maximized
     End Sub
 

@@ -19,7 +19,10 @@ CREATE TABLE IF NOT EXISTS ame_mt_ite_fa (
   dou_salvage DOUBLE       NOT NULL DEFAULT 0,
   tin_ob      TINYINT(1)   NOT NULL DEFAULT 0,
   dat_ob      DATE         NULL,          -- last day of the opening-balance month (tin_ob = 1)
-  int_jid     INT          NOT NULL DEFAULT 0  -- opening-balance journal entry, 0 = none
+  int_jid     INT          NOT NULL DEFAULT 0, -- opening-balance journal entry, 0 = none
+  -- The asset's row goes and is renamed with its item, so the browse set (INDEX_NUM over this
+  -- table) always holds exactly the fixed assets.
+  FOREIGN KEY (var_id) REFERENCES ame_mt_ite (var_id) ON DELETE CASCADE ON UPDATE CASCADE
 );
 
 -- One row per month of the recovery period (rebuilt by FA_ITE_SET.MyGenerateSchedule).

@@ -3,7 +3,11 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>The test database, its data, and the answers to modal windows.</summary>
 Public Module TestSupport
-    Public Const Connection As String = "Server=localhost;Database=fa_test;Uid=fa;Pwd=fa;SslMode=None;AllowPublicKeyRetrieval=true"
+    ''' <summary>The database is fa_test, or the one FA_TEST_DB names.</summary>
+    Public ReadOnly Database As String = If(Environment.GetEnvironmentVariable("FA_TEST_DB"), "fa_test")
+    Public ReadOnly Connection As String = "Server=localhost;Database=" & Database & ";Uid=fa;Pwd=fa;SslMode=None;AllowPublicKeyRetrieval=true"
+    ''' <summary>The picture and attachment folder of this database.</summary>
+    Public ReadOnly ImgPath As String = "/tmp/fa_img_" & Database
     ''' <summary>The texts of the message boxes answered since the last Reset.</summary>
     Public Messages As New List(Of String)
     Private ReadOnly Handlers As New Queue(Of Action(Of Form))
@@ -22,6 +26,9 @@ Public Module TestSupport
         Next
         Sql("DELETE FROM ame_sys_user_right WHERE var_userid <> 'ADMIN'")
         Sql("UPDATE ame_sys_prefix SET int_next = 1")
+        Sql("UPDATE ame_sys_config SET var_name = @p0 WHERE var_id = 'IMG_PATH'", ImgPath)
+        If IO.Directory.Exists(ImgPath) Then IO.Directory.Delete(ImgPath, True)
+        IO.Directory.CreateDirectory(ImgPath)
     End Sub
 
     Public Sub Sql(Text As String, ParamArray Values() As Object)
