@@ -111,3 +111,30 @@ Public Module TestSupport
         End If
     End Sub
 End Module
+
+''' <summary>A test on fresh data; Open shows the main window and opens a window through its menu, as a user does.</summary>
+Public MustInherit Class WindowTest
+    Implements IDisposable
+
+    Protected Main As Main.MainWindow
+
+    Public Sub New()
+        Reset()
+        MasterData()
+    End Sub
+
+    Protected Function Open(Of T As Form)(Entry As Func(Of Main.MainWindow, ToolStripMenuItem)) As T
+        If Main Is Nothing Then
+            Main = New Main.MainWindow
+            CustomModule.F = Main
+            Main.Show()
+        End If
+        Entry(Main).PerformClick()
+        Application.DoEvents()
+        Return Main.MdiChildren.OfType(Of T).Last
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Main IsNot Nothing Then Main.Close()
+    End Sub
+End Class
