@@ -47,9 +47,18 @@ Public Class CustomDataGridView
                 HeaderCheck = New CheckBox With {.Size = New Size(15, 15), .BackColor = Color.Transparent}
                 Controls.Add(HeaderCheck)
             End If
-            Dim R As Rectangle = GetCellDisplayRectangle(0, -1, True)
-            HeaderCheck.Location = New Point(R.Left + (R.Width - 15) \ 2, R.Top + (R.Height - 15) \ 2)
+            PlaceHeaderCheck()
         End If
+    End Sub
+
+    Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
+        MyBase.OnColumnWidthChanged(e)
+        If HeaderCheck IsNot Nothing AndAlso e.Column.Index = 0 Then PlaceHeaderCheck()
+    End Sub
+
+    Private Sub PlaceHeaderCheck()
+        Dim R As Rectangle = GetCellDisplayRectangle(0, -1, True)
+        HeaderCheck.Location = New Point(R.Left + (R.Width - 15) \ 2, R.Top + (R.Height - 15) \ 2)
     End Sub
 
     ''' <summary>Only a click ticks the rows; the window may set Checked itself without touching them.</summary>
