@@ -32,5 +32,6 @@ if [ "$MODE" = start ]; then
 else
   export FA_TEST_DB="${FA_TEST_DB:-fa_test}"
   load_db "$FA_TEST_DB"
-  mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}"
+  PKGS="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')"
+  mono "$PKGS/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}"
 fi
