@@ -24,6 +24,9 @@ Public Module TestSupport
                                  "ame_gl_je", "ame_gl_je_det", "ame_sys_opt_field", "ame_sys_opt_value", "ame_ap_po_det", "ame_ap_po", "ame_ap_in_det", "ame_ap_in", "ame_ic_tf_det", "ame_ic_tf"}
             Sql("DELETE FROM " & T)
         Next
+        For Each T As String In {"ap_po", "ap_in", "ap_ret", "ap_dn", "ar_quo", "ar_so", "ar_in", "ar_ret", "ar_cn", "ic_tf", "ic_iu", "ic_icuom", "ic_ip", "ic_ia"}
+            Sql("DELETE FROM ame_" & T & "_det") : Sql("DELETE FROM ame_" & T)
+        Next
         Sql("DELETE FROM ame_sys_user_right WHERE var_userid <> 'ADMIN'")
         Sql("UPDATE ame_sys_prefix SET int_next = 1")
         Sql("UPDATE ame_sys_config SET var_name = @p0 WHERE var_id = 'IMG_PATH'", ImgPath)
