@@ -291,7 +291,7 @@ Public Class FA_ITE_FA_GRO
                 End If
                 ' The picture is copied only after the database writes. An error here is reported,
                 ' but the group is already saved.
-                Dim SRC_DIR = GetTable("ame_sys_config", "COALESCE(var_name,'')", , {"var_id", "=", "IMG_PATH"})(0)(0)
+                Dim SRC_DIR As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", , {"var_id", "=", "IMG_PATH"})(0)(0)
                 If DirectoryExists(SRC_DIR) And UploadFile Then
                     Dim DIR_Img As String = Application.StartupPath & "\File\IMG\MT_ITE_GRO"
                     Dim DIR_THUMB = SRC_DIR
