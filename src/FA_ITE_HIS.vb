@@ -54,6 +54,8 @@ Public Class FA_ITE_HIS
         Dim dr As DataGridViewRow = DGV1.Rows(e.RowIndex)
         Dim _Frm As Form = GetChild("GL_JE", "GL_JE")
         Dim _GL_JE As GL_JE = Nothing
+        ' Under ShowDialog, this closes the dialog with OK.
+        DialogResult = DialogResult.OK
         ' An open journal entry window is reused instead of opening a second one.
         If IsNothing(_Frm) = True Then _GL_JE = New GL_JE() Else _GL_JE = _Frm
         With _GL_JE
@@ -64,8 +66,6 @@ Public Class FA_ITE_HIS
             ARR_INDEX(31) = INDEX_NUM("ame_gl_je", dr.Cells(0).Value, "")
             .B_N.PerformClick()
         End With
-        ' Under ShowDialog, this closes the dialog with OK.
-        DialogResult = DialogResult.OK
     End Sub
     ''' <summary>
     ''' Params(0) is the key passed to the procedure as P3 and Params(1) is the decimal places, so

@@ -103,7 +103,16 @@ Public Module TestSupport
         Dim Modal As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None)
         If Modal Is Nothing Then Exit Sub
         If Handlers.Count > 0 Then
-            Handlers.Dequeue()(Modal)
+            ' A busy timer doesn't tick: a fresh one answers the modals this answer opens.
+            Dim Outer As Timer = Ticker
+            Ticker = New Timer With {.Interval = 50}
+            Ticker.Start()
+            Try
+                Handlers.Dequeue()(Modal)
+            Finally
+                Ticker.Dispose()
+                Ticker = Outer
+            End Try
         Else
             ' Nothing expected this window: note it and close it, so a test never hangs.
             Messages.Add("UNEXPECTED: " & MessageText(Modal))
