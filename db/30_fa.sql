@@ -92,9 +92,8 @@ DELIMITER $$
 DROP PROCEDURE IF EXISTS AME_PRO_LOAD_MT_ITE_FA $$
 CREATE PROCEDURE AME_PRO_LOAD_MT_ITE_FA(IN P1 VARCHAR(255))
 BEGIN
-  SELECT var_id, var_name, int_sort FROM ame_sys_type
-   WHERE var_id = 'FA_METHOD_DEPRECIATION' ORDER BY int_sort, var_name;
-  SELECT int_qty, int_price, int_per, int_amt FROM ame_sys_dec WHERE var_id = 'DEC_FUN';
+  SELECT var_id, var_name FROM ame_sys_type WHERE var_id = 'FA_METHOD_DEPRECIATION' ORDER BY int_sort;
+  SELECT int_amt FROM ame_sys_dec WHERE var_id = 'DEC_FUN';
   SELECT T1.var_id,
          COALESCE(T2.var_meth, '') AS var_meth,
          COALESCE(T2.dat_beg, CURDATE()) AS dat_beg,
@@ -221,13 +220,12 @@ BEGIN
   END IF;
 END $$
 
--- P3 1 posts entry P1, 0 unposts it; the schedule months it posted follow.
+-- P3 1 posts entry P1 (user P2), 0 unposts it.
 DROP PROCEDURE IF EXISTS AME_PRO_POST_GL_JE_2 $$
 CREATE PROCEDURE AME_PRO_POST_GL_JE_2(IN P1 INT, IN P2 VARCHAR(255), IN P3 INT)
 BEGIN
   UPDATE ame_gl_je SET var_status = IF(P3 = 1, 'Posted', 'Unposted'), var_modify = P2, dat_modify = NOW()
    WHERE int_jid = P1;
-  UPDATE ame_mt_ite_fa_sd SET tin_posted = IF(P3 = 1, 1, 0) WHERE int_jid = P1 AND P1 <> 0;
 END $$
 
 DELIMITER ;

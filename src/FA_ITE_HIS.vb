@@ -54,7 +54,8 @@ Public Class FA_ITE_HIS
         Dim dr As DataGridViewRow = DGV1.Rows(e.RowIndex)
         Dim _Frm As Form = GetChild("GL_JE", "GL_JE")
         Dim _GL_JE As GL_JE = Nothing
-        ' Under ShowDialog, this closes the dialog with OK.
+        ' Under ShowDialog, this closes the dialog with OK. Set before GL_JE opens: until then Mono
+        ' keeps the main window disabled, and B_N.PerformClick does nothing.
         DialogResult = DialogResult.OK
         ' An open journal entry window is reused instead of opening a second one.
         If IsNothing(_Frm) = True Then _GL_JE = New GL_JE() Else _GL_JE = _Frm

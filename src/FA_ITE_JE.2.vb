@@ -20,15 +20,8 @@ Partial Public Class FA_ITE_JE
                 Exit Sub
             End If
             Dim A_LINES As List(Of DataGridViewRow) = (From r As DataGridViewRow In DGV4.Rows.Cast(Of DataGridViewRow)() Where A_ITEMS.Contains(NullOK(r.Cells("Asset ID").Value)) Select r).ToList
-            Dim A_NOACC As String = (From r As DataGridViewRow In A_LINES Where NullOK(r.Cells("Account ID").Value) = "" Select NullOK(r.Cells("Asset ID").Value)).FirstOrDefault
-            If A_NOACC IsNot Nothing Then
-                MsgBox("Asset " & A_NOACC & " has no depreciation expense or accumulated depreciation account.", MsgBoxStyle.Exclamation, AppMsg)
-                Exit Sub
-            End If
-
             Dim A_DATE As Date = New Date(D_DATE.Value.Year, D_DATE.Value.Month, Date.DaysInMonth(D_DATE.Value.Year, D_DATE.Value.Month))
-            ' The next number also passes every number an asset holds for its opening balance.
-            Dim A_JID As Integer = GetTable("ame_gl_je T1", "GREATEST(COALESCE(MAX(T1.int_jid), 0), (SELECT COALESCE(MAX(T2.int_jid), 0) FROM ame_mt_ite_fa T2)) + 1", Nothing, Nothing, Nothing, Nothing).Rows(0)(0)
+            Dim A_JID As Integer = GetTable("ame_gl_je T1", "COALESCE(MAX(T1.int_jid), 0) + 1", Nothing, Nothing, Nothing, Nothing).Rows(0)(0)
             InsertTable("ame_gl_je", "int_jid", A_JID, "dat_date", A_DATE, _
                         "var_desc", "Depreciation " & A_DATE.ToString("MMMM-yyyy", Globalization.CultureInfo.InvariantCulture), _
                         "var_status", "Posted", "var_create", UID, "dat_create", Now)

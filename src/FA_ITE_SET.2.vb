@@ -16,29 +16,18 @@ Partial Public Class FA_ITE_SET
     ''' </summary>
     Sub MyGenerateSchedule()
         Try
-            Dim A_DT As DataTable = GetTable("ame_mt_ite_fa", "dat_beg, COALESCE(int_periody, 0), COALESCE(int_periodm, 0), COALESCE(dou_cost, 0), COALESCE(dou_salvage, 0), COALESCE(var_meth, ''), COALESCE(tin_ob, 0), dat_ob", Nothing, {"var_id", "=", PRO_ITEM}, Nothing, Nothing)
-            If A_DT.Rows.Count = 0 OrElse IsDBNull(A_DT.Rows(0)(0)) Then Exit Sub
+            Dim A_DT As DataTable = GetTable("ame_mt_ite_fa", "dat_beg, int_periody, int_periodm, dou_cost, dou_salvage, var_meth, tin_ob, dat_ob", Nothing, {"var_id", "=", PRO_ITEM}, Nothing, Nothing)
             Dim A_BEG As Date = CDate(A_DT.Rows(0)(0))
             Dim A_N As Integer = CInt(ToDouble(A_DT.Rows(0)(1), 0) * 12 + ToDouble(A_DT.Rows(0)(2), 0))
             Dim A_COST As Double = ToDouble(A_DT.Rows(0)(3), A_DEC_AMT_FUN)
             Dim A_DEPRE As Double = ToDouble(A_COST - ToDouble(A_DT.Rows(0)(4), A_DEC_AMT_FUN), A_DEC_AMT_FUN)
             Dim A_METH As String = UCase(NullOK(A_DT.Rows(0)(5)))
-            Dim A_OB As Boolean = ToBoolean(A_DT.Rows(0)(6)) AndAlso Not IsDBNull(A_DT.Rows(0)(7))
+            Dim A_OB As Boolean = ToBoolean(A_DT.Rows(0)(6))
             Dim A_DATE_OB As Date = If(A_OB, CDate(A_DT.Rows(0)(7)), Date.MinValue)
 
-            ' The asset's old opening-balance entry goes; an entry holding lines of anything else is
-            ' left alone and the asset takes a new number.
-            If A_JID <> 0 Then
-                If Exist("ame_gl_je_det", "int_jid", {"int_jid", "=", A_JID, "AND", "CONCAT(COALESCE(var_itemid, ''), '|', COALESCE(var_doctype, ''))", "<>", PRO_ITEM & "|OB"}, New String() {}, False) Then
-                    A_JID = 0
-                Else
-                    DeleteTable("ame_gl_je_det", "int_jid", "=", A_JID)
-                    DeleteTable("ame_gl_je", "int_jid", "=", A_JID)
-                End If
-            End If
-            If A_OB AndAlso A_JID = 0 Then
-                A_JID = GetTable("ame_gl_je T1", "COALESCE(MAX(T1.int_jid), 0) + 1", Nothing, Nothing, Nothing, Nothing).Rows(0)(0)
-            End If
+            ' A_JID is the asset's entry number (M_DONE_Click reserves one): its old opening-balance entry goes.
+            DeleteTable("ame_gl_je_det", "int_jid", "=", A_JID)
+            DeleteTable("ame_gl_je", "int_jid", "=", A_JID)
 
             Dim A_ACC As DataTable = GetTable("ame_mt_acc_set", "var_type, var_accid", "var_subgroupid", {"var_groupid", "=", PRO_ITEM, "AND", "var_type", "IN", New String() {"FA_DEPRE_EXP", "FA_ACCU_DEPRE"}}, Nothing, Nothing)
             Dim A_ACC_EXP As String = (From r As DataRow In A_ACC.Rows Where NullOK(r(0)) = "FA_DEPRE_EXP" Select NullOK(r(1))).FirstOrDefault
