@@ -85,7 +85,7 @@ Public Class DepreciationTests
                 Bad(Sub() S.T_COST.Text = "-1", Sub() S.T_COST.Text = "1000")
                 Bad(Sub() S.T_SALVAGE.Text = "-1", Sub() S.T_SALVAGE.Text = "0")
                 Bad(Sub() S.C_METHOD.SelectedIndex = -1, Sub() S.C_METHOD.SelectedIndex = 0)
-                Bad(Sub() Fill(S, "1000", "0", "Straight Line", "1", 1), Nothing)
+                Bad(Sub() Fill(S, "1000", "0", "Straight Line", "1", 1), Nothing)      ' opening balance in the start month
                 S.M_CLOSE.PerformClick()
             End Sub}
         ' Each bad input gets its message, and the window stays open.
