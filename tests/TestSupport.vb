@@ -11,6 +11,7 @@ Public Module TestSupport
     ''' <summary>The texts of the message boxes answered since the last Reset.</summary>
     Public Messages As New List(Of String)
     Private ReadOnly Handlers As New Queue(Of Action(Of Form))
+    Private ReadOnly Answering As New HashSet(Of Form)
     Private WithEvents Ticker As Timer
     Private TickerThread As Threading.Thread
 
@@ -100,10 +101,20 @@ Public Module TestSupport
     End Function
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        Dim Modal As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None)
+        Dim Modal As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso Not Answering.Contains(f))
         If Modal Is Nothing Then Exit Sub
         If Handlers.Count > 0 Then
-            Handlers.Dequeue()(Modal)
+            ' Answered after this tick returns: Mono runs no tick inside another, so a modal window
+            ' that the answer opens (a message box after a click) is answered by a later tick.
+            Dim Answer = Handlers.Dequeue()
+            Answering.Add(Modal)
+            Modal.BeginInvoke(Sub()
+                                  Try
+                                      Answer(Modal)
+                                  Finally
+                                      Answering.Remove(Modal)
+                                  End Try
+                              End Sub)
         Else
             ' Nothing expected this window: note it and close it, so a test never hangs.
             Messages.Add("UNEXPECTED: " & MessageText(Modal))
