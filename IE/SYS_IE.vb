@@ -20,14 +20,14 @@ Public Class SYS_IE
         MT_ITE_GRO
     End Enum
 
-    Public ReadOnly Mode As IMP_EXP
-    Public ReadOnly Target As FORM_NAME
-    Public ReadOnly Caption As String
+    Private ReadOnly Mode As IMP_EXP
+    Private ReadOnly Target As FORM_NAME
+    Private ReadOnly Caption As String
     Public WithEvents L_FILE As Label
     Public WithEvents T_FILE As TextBox
     Public WithEvents B_BROWSE, B_RUN, B_CLOSE As Button
     ''' <summary>Counts of the last Import.</summary>
-    Public Added, Updated, Refused As Integer
+    Private Added, Updated, Refused As Integer
 
     ' Header, where the value lives (ite = ame_mt_ite / ame_mt_ite_gro, fa = ame_mt_ite_fa,
     ' acc = ame_mt_acc_set link of that type), column, kind (S text, N number, I integer, B 0/1, D date).

@@ -54,28 +54,19 @@ Public Class MT_CHA_KEY
 
     ''' <summary>
     ''' Renames OldID to NewID in Param(0), in every base table of the database having a column
-    ''' Param(1), and in the tables keyed by var_id that hang on the record; all or nothing.
-    ''' Then moves the record's attachment folder (IMG_PATH\module\id) along.
+    ''' Param(1), and for an item in its FA, schedule and unit rows, account links and option
+    ''' values; all or nothing.
     ''' </summary>
     Public Sub ChangeKey(OldID As String, NewID As String)
-        Dim Table = Param(0), RefCol = If(Param.Count > 1, Param(1), "")
-        ' var_id tables that belong to the record, which account links are its own (an item and a
-        ' group may share an ID), and its attachment module folder.
-        Dim Details() As String = {}, AccFilter = "", Module_ = ""
-        Select Case LCase(Table)
-            Case "ame_mt_ite"
-                Details = {"ame_mt_ite_fa", "ame_mt_ite_fa_sd", "ame_mt_ite_uom", "ame_mt_ite_ass", "ame_mt_ite_pri", "ame_mt_ite_pri_his"}
-                AccFilter = "var_type NOT LIKE '%-GRO'" : Module_ = "MT_ITE"
-            Case "ame_mt_ite_gro"
-                AccFilter = "var_type LIKE '%-GRO'" : Module_ = "MT_ITE_GRO"
-        End Select
+        Dim Table = Param(0), RefCol = Param(1)
         Using Cn As New MySqlConnection(ConnectionString)
             Cn.Open()
-            ' Columns of the base tables (views excluded) of the current database.
-            Dim Cols As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-            Using Cmd As New MySqlCommand("SELECT C.TABLE_NAME, C.COLUMN_NAME FROM information_schema.COLUMNS C JOIN information_schema.TABLES T ON T.TABLE_SCHEMA = C.TABLE_SCHEMA AND T.TABLE_NAME = C.TABLE_NAME WHERE C.TABLE_SCHEMA = DATABASE() AND T.TABLE_TYPE = 'BASE TABLE'", Cn)
+            ' Base tables (views excluded) of the current database with a column RefCol.
+            Dim Refs As New List(Of String)
+            Using Cmd As New MySqlCommand("SELECT C.TABLE_NAME FROM information_schema.COLUMNS C JOIN information_schema.TABLES T ON T.TABLE_SCHEMA = C.TABLE_SCHEMA AND T.TABLE_NAME = C.TABLE_NAME WHERE C.TABLE_SCHEMA = DATABASE() AND T.TABLE_TYPE = 'BASE TABLE' AND C.COLUMN_NAME = @C", Cn)
+                Cmd.Parameters.AddWithValue("@C", RefCol)
                 Using R = Cmd.ExecuteReader()
-                    While R.Read() : Cols.Add(R.GetString(0) & "." & R.GetString(1)) : End While
+                    While R.Read() : Refs.Add(R.GetString(0)) : End While
                 End Using
             End Using
             Using Tr = Cn.BeginTransaction()
@@ -87,32 +78,18 @@ Public Class MT_CHA_KEY
                               End Using
                           End Sub
                 Run(Table, "var_id", "")
-                ' Every table that refers to the key by Param(1); account links are done below.
-                If RefCol <> "" Then
-                    For Each TC In Cols.Where(Function(x) x.EndsWith("." & RefCol, StringComparison.OrdinalIgnoreCase)).ToList
-                        Dim Tb = TC.Substring(0, TC.Length - RefCol.Length - 1)
-                        If AccFilter <> "" AndAlso LCase(Tb) = "ame_mt_acc_set" Then Continue For
-                        Run(Tb, RefCol, "")
+                Refs.ForEach(Sub(Tb) Run(Tb, RefCol, ""))
+                If LCase(Table) = "ame_mt_ite" Then
+                    For Each Tb In {"ame_mt_ite_fa", "ame_mt_ite_fa_sd", "ame_mt_ite_uom"}
+                        Run(Tb, "var_id", "")
                     Next
+                    ' The item's own account links: a group may share its ID (group links end in -GRO).
+                    Run("ame_mt_acc_set", "var_groupid", "var_type NOT LIKE '%-GRO'")
+                    ' Option values of the item window (saved with FIELD_FORM.REG_ITEM).
+                    Run("ame_sys_opt_value", "var_recid", "int_form = " & CInt(FIELD_FORM.REG_ITEM))
                 End If
-                For Each Tb In Details
-                    If Cols.Contains(Tb & ".var_id") Then Run(Tb, "var_id", "")
-                Next
-                If AccFilter <> "" AndAlso Cols.Contains("ame_mt_acc_set.var_groupid") Then Run("ame_mt_acc_set", "var_groupid", AccFilter)
-                ' Option values of the item window (saved with FIELD_FORM.REG_ITEM).
-                If Module_ = "MT_ITE" AndAlso Cols.Contains("ame_sys_opt_value.var_recid") Then Run("ame_sys_opt_value", "var_recid", "int_form = " & CInt(FIELD_FORM.REG_ITEM))
                 Tr.Commit()
             End Using
         End Using
-        ' Attachments follow the record (best effort: the rename is already committed).
-        If Module_ <> "" Then
-            Try
-                Dim Root As String = NullOK(GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0))
-                If IO.Path.DirectorySeparatorChar <> "\"c Then Root = Root.Replace("\"c, IO.Path.DirectorySeparatorChar)
-                Dim Src = IO.Path.Combine(Root, Module_, OldID), Dest = IO.Path.Combine(Root, Module_, NewID)
-                If Root <> "" AndAlso IO.Directory.Exists(Src) AndAlso Not IO.Directory.Exists(Dest) Then IO.Directory.Move(Src, Dest)
-            Catch
-            End Try
-        End If
     End Sub
 End Class
