@@ -103,7 +103,13 @@ Public Module TestSupport
         Dim Modal As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None)
         If Modal Is Nothing Then Exit Sub
         If Handlers.Count > 0 Then
-            Handlers.Dequeue()(Modal)
+            Try
+                Handlers.Dequeue()(Modal)
+            Catch ex As Exception
+                ' A failing answer closes the window too, so the test fails instead of hanging.
+                Messages.Add("FAILED: " & ex.Message)
+                Modal.DialogResult = DialogResult.Cancel
+            End Try
         Else
             ' Nothing expected this window: note it and close it, so a test never hangs.
             Messages.Add("UNEXPECTED: " & MessageText(Modal))

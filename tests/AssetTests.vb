@@ -1,0 +1,207 @@
+Imports Xunit
+Imports CustomClass
+Imports Lib6
+
+''' <summary>The Fixed Asset window (FA_ITE_FA), opened from the main window: jobs FA1-FA9, FA13, FA16-FA18.</summary>
+Public Class AssetTests
+    Inherits WindowTest
+
+    Private Frm As FA_ITE_FA
+
+    Private Sub OpenAsset()
+        Frm = Open(Of FA_ITE_FA)(Function(m) m.M_FA)
+    End Sub
+
+    Private Function Q(Text As String, ParamArray Values() As Object) As String
+        Return CustomModule.NullOK(Scalar(Text, Values))
+    End Function
+
+    ''' <summary>Group G1 (prefix MT_ITE) with its three accounts.</summary>
+    Private Sub Group()
+        Sql("INSERT INTO ame_mt_ite_gro (var_id, var_type, var_name, var_prefix) VALUES ('G1', 'Fixed Asset', 'Group One', 'MT_ITE')")
+        Sql("INSERT INTO ame_mt_acc_set VALUES ('IC-GRO','G1','NA','1500'), ('FA_ACCU_DEPRE-GRO','G1','NA','1600'), ('FA_DEPRE_EXP-GRO','G1','NA','6100')")
+    End Sub
+
+    ''' <summary>An asset as a save leaves it: item, FA row, accounts 1500/1600/6100, unit EA.</summary>
+    Private Sub Asset(Id As String, Name As String, Optional Code As String = "")
+        Sql("INSERT INTO ame_mt_ite (var_id, var_type, var_name, var_uomid, var_itemcode, var_prefix) VALUES (@p0, 'Fixed Asset', @p1, 'EA', @p2, 'MT_ITE')", Id, Name, Code)
+        Sql("INSERT INTO ame_mt_ite_fa (var_id, var_location) VALUES (@p0, 'L1')", Id)
+        Sql("INSERT INTO ame_mt_acc_set VALUES ('IC',@p0,'NA','1500'), ('FA_ACCU_DEPRE',@p0,'NA','1600'), ('FA_DEPRE_EXP',@p0,'NA','6100')", Id)
+        Sql("INSERT INTO ame_mt_ite_uom (var_id, var_uomid) VALUES (@p0, 'EA')", Id)
+    End Sub
+
+    ''' <summary>A posted AP-IN document with one line of the asset at L1.</summary>
+    Private Sub Received(Id As String)
+        Sql("INSERT INTO ame_ap_in (var_id, dat_date, var_status) VALUES ('PI-1', CURDATE(), 'Posted')")
+        Sql("INSERT INTO ame_ap_in_det (int_line, var_id, var_itemid, var_location, dou_qty, dou_amount) VALUES (1, 'PI-1', @p0, 'L1', 2, 500)", Id)
+    End Sub
+
+    Private Sub Save(ParamArray Answers() As Action(Of Form))
+        OnModal(Answers)
+        Frm.M_SAVE.PerformClick()
+    End Sub
+
+    Private Sub Enter(Box As TextBox, Text As String)
+        Box.Text = Text
+        Frm.TextBox_KeyPress(Box, New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    Private Function Count(Table As String, Id As String) As Integer
+        Return CInt(Scalar("SELECT COUNT(*) FROM " & Table & If(Table = "ame_mt_acc_set", " WHERE var_groupid = @p0", " WHERE var_id = @p0"), Id))
+    End Function
+
+    <Fact>
+    Public Sub NewAndSaveWriteTheAssetThenSavingAgainUpdatesIt()
+        Group()
+        OpenAsset()
+        Assert.False(Frm.T_NAME_EN.Enabled)
+        Assert.False(Frm.M_SAVE.Enabled)
+        Assert.Equal("MT_ITE", Frm.C_PREFIX.SelectedValue)
+        Assert.Equal("All", Frm.C_STATUS.Text)
+        Frm.M_NEW.PerformClick()
+        Assert.Equal("***NEW***", Frm.T_ID.Text)
+        Assert.Equal("1500", Frm.T_IC.Text)
+        Assert.True(Frm.T_NAME_EN.Enabled)
+        Frm.T_NAME_EN.Text = "Laptop" : Frm.T_UOM.Text = "EA" : Frm.T_VEN.Text = "V1" : Frm.T_ITE_GRO.Text = "G1"
+        Frm.T_AD.Text = "1600" : Frm.T_DE.Text = "6100" : Frm.T_SERIAL.Text = "S-1" : Frm.T_ORDER_PT.Text = "3"
+        Save(Reply(DialogResult.OK))
+        Assert.Equal({"The item 'MT_ITE-00001' has been saved."}, Messages)
+        Assert.Equal("MT_ITE-00001", Frm.T_ID.Text)
+        Assert.Equal("Fixed Asset|Laptop|G1|EA|V1|3|MT_ITE", Q("SELECT CONCAT_WS('|', var_type, var_name, var_groupid, var_uomid, var_venid, dou_order_pt, var_prefix) FROM ame_mt_ite"))
+        Assert.Equal("S-1", Q("SELECT var_serial FROM ame_mt_ite_fa WHERE var_id = 'MT_ITE-00001'"))
+        Assert.Equal("FA_ACCU_DEPRE 1600,FA_DEPRE_EXP 6100,IC 1500", Q("SELECT GROUP_CONCAT(var_type, ' ', var_accid ORDER BY var_type) FROM ame_mt_acc_set WHERE var_groupid = 'MT_ITE-00001'"))
+        Assert.Equal("EA", Q("SELECT var_uomid FROM ame_mt_ite_uom WHERE var_id = 'MT_ITE-00001'"))
+
+        Frm.T_NAME_EN.Text = "Laptop 2" : Frm.T_SERIAL.Text = "S-2" : Frm.T_DE.Text = ""
+        Save(Reply(DialogResult.OK))
+        Assert.Equal("The item 'MT_ITE-00001' has been updated.", Messages.Last)
+        Assert.Equal("1|Laptop 2|S-2|2", Q("SELECT CONCAT_WS('|', COUNT(*), MAX(T1.var_name), MAX(T2.var_serial), (SELECT COUNT(*) FROM ame_mt_acc_set WHERE var_groupid = T1.var_id)) FROM ame_mt_ite T1 JOIN ame_mt_ite_fa T2 USING (var_id)"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesBadDataAndAsksOnADuplicateName()
+        Asset("A1", "Chair", "C1")
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        Save(Reply(DialogResult.OK))
+        Frm.T_NAME_EN.Text = "Desk" : Frm.T_UOM.Text = "XX"
+        Save(Reply(DialogResult.OK))
+        Frm.T_UOM.Text = "OLD"
+        Save(Reply(DialogResult.OK))
+        Frm.T_UOM.Text = "EA" : Frm.T_ITEM_CODE.Text = "C1"
+        Save(Reply(DialogResult.OK))
+        Frm.T_ITEM_CODE.Text = "C2" : Frm.T_NAME_EN.Text = "Chair"
+        Save(Reply(DialogResult.No))
+        Assert.Equal({"Please fill in the required data.", "The Unit of Measure 'XX' is invalid or inactive.", "The Unit of Measure 'OLD' is invalid or inactive.",
+                      "The item code 'C1' already exists.", "The item name: 'Chair' is already exist. Do you want to continue save this name?"}, Messages)
+        Assert.Equal("1", Q("SELECT COUNT(*) FROM ame_mt_ite"))
+        Save(Reply(DialogResult.Yes), Reply(DialogResult.OK))
+        Assert.Equal("The item 'MT_ITE-00001' has been saved.", Messages.Last)
+        Assert.Equal("C2", Q("SELECT var_itemcode FROM ame_mt_ite WHERE var_id = 'MT_ITE-00001'"))
+    End Sub
+
+    <Fact>
+    Public Sub BrowseAndFindLoadTheAssetWithAccountsAndStock()
+        Asset("A1", "Chair") : Asset("A2", "Desk") : Asset("A3", "Lamp")
+        Received("A2")
+        OpenAsset()
+        Frm.B_F.PerformClick() : Assert.Equal("A1", Frm.T_ID.Text)
+        Frm.B_N.PerformClick() : Assert.Equal("Desk", Frm.T_NAME_EN.Text)
+        Assert.Equal("1600 Account 1600", Frm.T_AD.Text & " " & Frm.T_AD_NAME.Text)
+        Assert.Equal("L1 2 500", String.Join(" ", Frm.DGV7.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value)))
+        Frm.B_L.PerformClick() : Assert.Equal("A3", Frm.T_ID.Text)
+        Assert.Equal(0, Frm.DGV7.RowCount)
+        Frm.B_P.PerformClick() : Assert.Equal("A2", Frm.T_ID.Text)
+        OnModal(Pick("A1"))
+        Frm.T_ID.Text = ""
+        Frm.B_ID.PerformClick() : Assert.Equal("Chair", Frm.T_NAME_EN.Text)
+        Enter(Frm.T_ID, "Lamp") : Assert.Equal("A3", Frm.T_ID.Text)
+        Assert.Null(Frm.Controls("SHOW"))
+        ' Several matches: the list stays open; Enter or a double-click picks.
+        Enter(Frm.T_ID, "A")
+        Dim List = CType(Frm.Controls("SHOW"), SHOW)
+        Assert.Equal(3, List.dgv.RowCount)
+        List.dgv.Rows(1).Selected = True
+        Frm.Temp_GridView_KeyDown(List.dgv, New KeyEventArgs(Keys.Enter))
+        Assert.Equal("A2", Frm.T_ID.Text)
+        Enter(Frm.T_ID, "A")
+        List = CType(Frm.Controls("SHOW"), SHOW)
+        List.dgv.Rows(0).Selected = True
+        Frm.Temp_GridView_CellDoubleClick(List.dgv, New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("A1", Frm.T_ID.Text)
+        Assert.Null(Frm.Controls("SHOW"))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LookUpsFillTheirFields()
+        Group()
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        OnModal(Pick("G1"), Pick("EA"), Pick("V1"), Pick("L1"))
+        Frm.B_ITE_GRO.PerformClick() : Frm.B_UOM.PerformClick() : Frm.B_VEN.PerformClick()
+        Frm.TC.SelectedTab = Frm.TP7
+        Frm.B_LOC.PerformClick()
+        Assert.Equal("G1 MT_ITE EA V1 L1", String.Join(" ", Frm.T_ITE_GRO.Text, Frm.C_PREFIX.SelectedValue, Frm.T_UOM.Text, Frm.T_VEN.Text, Frm.T_LOC.Text))
+        Assert.Equal("1500 Account 1500 1600 Account 1600 6100 Account 6100", String.Join(" ", Frm.T_IC.Text, Frm.T_IC_NAME.Text, Frm.T_AD.Text, Frm.T_AD_NAME.Text, Frm.T_DE.Text, Frm.T_DE_NAME.Text))
+        Frm.TC.SelectedTab = Frm.TP11
+        Frm.T_IC.Text = "" : Frm.T_AD.Text = "" : Frm.T_DE.Text = ""
+        OnModal(Pick("6100"), Pick("1500"), Pick("1600"))
+        Frm.B_IC.PerformClick() : Frm.B_AD.PerformClick() : Frm.B_DE.PerformClick()
+        Assert.Equal("6100 Account 6100 1500 Account 1500 1600 Account 1600", String.Join(" ", Frm.T_IC.Text, Frm.T_IC_NAME.Text, Frm.T_AD.Text, Frm.T_AD_NAME.Text, Frm.T_DE.Text, Frm.T_DE_NAME.Text))
+        ' A typed code, on leaving the box: a known one gets its name, an unknown one is cleared.
+        Frm.T_IC.Text = "1600" : Frm.T_IC.Select() : Frm.T_AD.Text = "777" : Frm.T_AD.Select() : Frm.T_DE.Select()
+        Assert.Equal("1600 Account 1600", Frm.T_IC.Text & " " & Frm.T_IC_NAME.Text)
+        Assert.Equal("", Frm.T_AD.Text & Frm.T_AD_NAME.Text)
+        ' Enter with one match takes it.
+        Frm.T_ITE_GRO.Text = "" : Frm.T_IC.Text = ""
+        Enter(Frm.T_ITE_GRO, "Group") : Enter(Frm.T_UOM, "Each") : Enter(Frm.T_VEN, "Vendor") : Enter(Frm.T_LOC, "Head")
+        Assert.Equal("G1 1500 EA V1 L1", String.Join(" ", Frm.T_ITE_GRO.Text, Frm.T_IC.Text, Frm.T_UOM.Text, Frm.T_VEN.Text, Frm.T_LOC.Text))
+        Enter(Frm.T_IC, "Account 61") : Enter(Frm.T_AD, "Account 15") : Enter(Frm.T_DE, "Account 16")
+        Assert.Equal("6100 Account 6100 1500 Account 1500 1600 Account 1600", String.Join(" ", Frm.T_IC.Text, Frm.T_IC_NAME.Text, Frm.T_AD.Text, Frm.T_AD_NAME.Text, Frm.T_DE.Text, Frm.T_DE_NAME.Text))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAsksRemovesTheRowsAndRefusesAnAssetInUse()
+        Asset("A1", "Chair") : Asset("A2", "Desk")
+        Received("A2")
+        OpenAsset()
+        Frm.B_L.PerformClick()
+        OnModal(Reply(DialogResult.OK))
+        Frm.M_DELETE.PerformClick()
+        Frm.B_F.PerformClick()
+        OnModal(Reply(DialogResult.No))
+        Frm.M_DELETE.PerformClick()
+        Assert.Equal(4, Count("ame_mt_acc_set", "A1") + Count("ame_mt_ite_uom", "A1"))
+        OnModal(Reply(DialogResult.Yes), Reply(DialogResult.OK))
+        Frm.M_DELETE.PerformClick()
+        Assert.Equal({"'A2' is in use and cannot be deleted.", "Do you want to delete the item 'A1'?", "Do you want to delete the item 'A1'?", "The item 'A1' has been deleted."}, Messages)
+        Assert.Equal(0, Count("ame_mt_ite", "A1") + Count("ame_mt_ite_fa", "A1") + Count("ame_mt_acc_set", "A1") + Count("ame_mt_ite_uom", "A1"))
+        Assert.Equal(1, Count("ame_mt_ite", "A2"))
+        Assert.Equal("***NEW***", Frm.T_ID.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CopyAsTemplateAndCopyFromAnotherAsset()
+        Asset("A1", "Chair")
+        OpenAsset()
+        Frm.B_F.PerformClick()
+        Frm.M_COPY_1.PerformClick()
+        Assert.Equal("***NEW***", Frm.T_ID.Text)
+        Assert.False(Frm.M_DELETE.Enabled)
+        Frm.T_NAME_EN.Text = "Chair 2"
+        Save(Reply(DialogResult.OK))
+        Frm.M_NEW.PerformClick()
+        OnModal(Pick("A1"))
+        Frm.M_COPY_2.PerformClick()
+        Assert.Equal("***NEW*** Chair 1600", Frm.T_ID.Text & " " & Frm.T_NAME_EN.Text & " " & Frm.T_AD.Text)
+        Frm.T_NAME_EN.Text = "Chair 3"
+        Save(Reply(DialogResult.OK))
+        Assert.Equal({"The item 'MT_ITE-00001' has been saved.", "The item 'MT_ITE-00002' has been saved."}, Messages)
+        For Each Id In {"MT_ITE-00001", "MT_ITE-00002"}
+            Assert.Equal("EA L1 3 1", String.Join(" ", Q("SELECT var_uomid FROM ame_mt_ite WHERE var_id = @p0", Id), Q("SELECT var_location FROM ame_mt_ite_fa WHERE var_id = @p0", Id), Count("ame_mt_acc_set", Id), Count("ame_mt_ite_uom", Id)))
+        Next
+        Assert.Equal(1, Count("ame_mt_ite", "A1"))
+    End Sub
+End Class
