@@ -204,4 +204,108 @@ Public Class AssetTests
         Next
         Assert.Equal(1, Count("ame_mt_ite", "A1"))
     End Sub
+
+    ''' <summary>Answers the file dialog as a user does: types the file name and presses Open.</summary>
+    Private Function Choose(File As String) As Action(Of Form)
+        Return Sub(Dlg)
+                   Const B = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                   Dim Owner = Dlg.GetType.GetField("owner", B).GetValue(Dlg)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", B).GetValue(Owner), ComboBox).Text = File
+                   CType(GetType(FileDialog).GetField("openSaveButton", B).GetValue(Owner), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The context-menu key over the control: its menu opens with the control as source.</summary>
+    Private Sub MenuKey(Ctl As Control)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl, {Message.Create(Ctl.Handle, &H7B, Ctl.Handle, New IntPtr(-1))})
+    End Sub
+
+    <Fact>
+    Public Sub PictureIsAttachedSavedWithAThumbnailShownAgainAndRemoved()
+        Dim Png As String = IO.Path.Combine(IO.Path.GetTempPath, "fa_asset_pic.png")
+        Using Bmp As New Bitmap(40, 30)
+            Bmp.Save(Png, Imaging.ImageFormat.Png)
+        End Using
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        Frm.T_NAME_EN.Text = "Desk" : Frm.T_UOM.Text = "EA"
+        MenuKey(Frm.P_PIC)
+        OnModal(Choose(Png))
+        Frm.CTMS_ATTACH.PerformClick()
+        Assert.NotNull(Frm.P_PIC.ImageLocation)
+        Save(Reply(DialogResult.OK))
+        Assert.Equal("MT_ITE-00001.png", Q("SELECT var_img FROM ame_mt_ite"))
+        Assert.True(IO.File.Exists(ImgPath & "/MT_ITE/MT_ITE-00001.png"))
+        Assert.True(IO.File.Exists(ImgPath & "/MT_ITE/thumb/MT_ITE-00001.png"))
+        Frm.M_NEW.PerformClick()
+        Assert.Null(Frm.P_PIC.ImageLocation)
+        Frm.B_F.PerformClick()
+        Assert.True(IO.File.Exists(Frm.P_PIC.ImageLocation))
+        MenuKey(Frm.P_PIC)
+        Frm.CTMS_REMOVE.PerformClick()
+        Assert.Null(Frm.P_PIC.ImageLocation)
+        Save(Reply(DialogResult.OK))
+        Assert.Equal("", Q("SELECT var_img FROM ame_mt_ite"))
+        Assert.Equal({"The item 'MT_ITE-00001' has been saved.", "The item 'MT_ITE-00001' has been updated."}, Messages)
+    End Sub
+
+    <Fact>
+    Public Sub DateRangesSetTheDatesAndAllTicksTheList()
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        Frm.C_RANGE.SelectedItem = "This Year"
+        Assert.Equal(New Date(Today.Year, 1, 1) & " " & New Date(Today.Year, 12, 31), Frm.D_DF.Value.Date & " " & Frm.D_DT.Value.Date)
+        Frm.C_RANGE1.SelectedItem = "Today"
+        Assert.Equal(Today & " " & Today, Frm.D_DF1.Value.Date & " " & Frm.D_DT1.Value.Date)
+        For Each List In {Frm.C_LIST1, Frm.C_LIST2}
+            List.SelectedIndex = 0 : List.SetItemChecked(0, True)
+            Frm.MouseUpAndDown(List, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+            Assert.Equal(List.Items.Count, List.CheckedIndices.Count)
+            List.SelectedIndex = 3 : List.SetItemChecked(3, False)
+            Frm.MouseUpAndDown(List, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+            Assert.False(List.GetItemChecked(0))
+            List.SetItemChecked(3, True)
+            Frm.MouseUpAndDown(List, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+            Assert.True(List.GetItemChecked(0))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub NumberBoxesTakeOnlyNumbersAndShowThemFormatted()
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        Dim Key As New KeyPressEventArgs("x"c)
+        Frm.MyKeyPress(Frm.T_ORDER_PT, Key)
+        Assert.True(Key.Handled)
+        Key = New KeyPressEventArgs("5"c)
+        Frm.MyKeyPress(Frm.T_ORDER_PT, Key)
+        Assert.False(Key.Handled)
+        Frm.T_ORDER_PT.Text = "1234.567" : Frm.T_ORDER_PT.Select() : Frm.T_ORDER_QTY.Select()
+        Assert.Equal("1,234.57", Frm.T_ORDER_PT.Text)
+        Frm.MyMouseDown(Frm.T_ORDER_PT, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Assert.Equal("1234.57", Frm.T_ORDER_PT.Text)
+        Frm.T_ORDER_QTY.Text = "0.00"
+        Frm.MyMouseDown(Frm.T_ORDER_QTY, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Assert.Equal("", Frm.T_ORDER_QTY.Text)
+    End Sub
+
+    <Fact>
+    Public Sub RequiredOptionFieldBlocksTheSaveUntilFilled()
+        Sql("INSERT INTO ame_sys_opt_field (var_id, int_form, var_label, tin_require) VALUES ('COLOUR', 0, 'Colour', 1)")
+        OpenAsset()
+        Frm.M_NEW.PerformClick()
+        Frm.T_NAME_EN.Text = "Desk" : Frm.T_UOM.Text = "EA"
+        Save(Reply(DialogResult.OK))
+        Assert.Equal({"Please fill in the required data."}, Messages)
+        Assert.Same(Frm.TP9, Frm.TC.SelectedTab)
+        Assert.Equal("0", Q("SELECT COUNT(*) FROM ame_mt_ite"))
+        Dim Box As Control = Frm.TP9.Controls("OPT_COLOUR")
+        Box.Text = "Red"
+        Save(Reply(DialogResult.OK))
+        Assert.Equal("Red", Q("SELECT var_value FROM ame_sys_opt_value WHERE var_recid = 'MT_ITE-00001' AND var_fieldid = 'COLOUR'"))
+        Frm.M_NEW.PerformClick()
+        Assert.Equal("", Box.Text)
+        Frm.B_F.PerformClick()
+        Assert.Equal("Red", Box.Text)
+    End Sub
 End Class
