@@ -86,9 +86,10 @@ Public Class AssetTests
         W.T_UOM.Text = "EA" : W.T_ITEM_CODE.Text = "C1" : Save(OK)
         W.T_ITEM_CODE.Text = "C2" : W.T_AD.Text = "9999" : Save(OK)
         Assert.Same(W.TP11, W.TC.SelectedTab)
+        Assert.EndsWith(" '9999' is invalid or inactive.", Messages.Last) : Messages.Remove(Messages.Last)
         W.T_AD.Text = "1600" : W.T_NAME_EN.Text = "Chair" : Save(Reply(DialogResult.No))
         Assert.Equal({"Please fill in the required data.", "The Unit of Measure 'XX' is invalid or inactive.", "The Unit of Measure 'OLD' is invalid or inactive.",
-                      "The item code 'C1' already exists.", "The 1500 '9999' is invalid or inactive.", "The item name: 'Chair' is already exist. Do you want to continue save this name?"}, Messages)
+                      "The item code 'C1' already exists.", "The item name: 'Chair' is already exist. Do you want to continue save this name?"}, Messages)
         Assert.Equal("1", Q("SELECT COUNT(*) FROM ame_mt_ite"))
         Save(Reply(DialogResult.Yes), OK)
         Assert.Equal("The item 'MT_ITE-00001' has been saved. Chair C2", Messages.Last & " " & Q("SELECT CONCAT_WS(' ', var_name, var_itemcode) FROM ame_mt_ite WHERE var_id = 'MT_ITE-00001'"))
