@@ -114,6 +114,10 @@ Public Module TestSupport
             Modal.BeginInvoke(Sub()
                                   Try
                                       Answer(Modal)
+                                  Catch ex As Exception
+                                      ' A failing answer closes the window too, so the test fails instead of hanging.
+                                      Messages.Add("FAILED: " & ex.Message)
+                                      Modal.DialogResult = DialogResult.Cancel
                                   Finally
                                       Answering.Remove(Modal)
                                   End Try
