@@ -84,13 +84,13 @@ Partial Public Class FA_ITE_FA
             End If
         End If
         If Not Me.T_AD.Text.Trim = "" Then
-            If CustomClass.CustomModule.InvalidTextBoxDatabase(Me.T_AD, New String() {Me.T_IC.Text.Trim}, "ame_mt_acc", "var_id", "var_id", "=", Me.T_AD.Text.Trim, "AND", "tin_inactive", "=", 0) Then
+            If CustomClass.CustomModule.InvalidTextBoxDatabase(Me.T_AD, New String() {Me.T_AD.Text.Trim}, "ame_mt_acc", "var_id", "var_id", "=", Me.T_AD.Text.Trim, "AND", "tin_inactive", "=", 0) Then
                 Me.TC.SelectedTab = TP11
                 Return True
             End If
         End If
         If Not Me.T_DE.Text.Trim = "" Then
-            If CustomClass.CustomModule.InvalidTextBoxDatabase(Me.T_DE, New String() {Me.T_IC.Text.Trim}, "ame_mt_acc", "var_id", "var_id", "=", Me.T_DE.Text.Trim, "AND", "tin_inactive", "=", 0) Then
+            If CustomClass.CustomModule.InvalidTextBoxDatabase(Me.T_DE, New String() {Me.T_DE.Text.Trim}, "ame_mt_acc", "var_id", "var_id", "=", Me.T_DE.Text.Trim, "AND", "tin_inactive", "=", 0) Then
                 Me.TC.SelectedTab = TP11
                 Return True
             End If

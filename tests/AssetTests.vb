@@ -86,7 +86,7 @@ Public Class AssetTests
         W.T_UOM.Text = "EA" : W.T_ITEM_CODE.Text = "C1" : Save(OK)
         W.T_ITEM_CODE.Text = "C2" : W.T_AD.Text = "9999" : Save(OK)
         Assert.Same(W.TP11, W.TC.SelectedTab)
-        Assert.EndsWith(" '9999' is invalid or inactive.", Messages.Last) : Messages.Remove(Messages.Last)
+        Assert.Equal("The 9999 '9999' is invalid or inactive.", Messages.Last) : Messages.Remove(Messages.Last)
         W.T_AD.Text = "1600" : W.T_NAME_EN.Text = "Chair" : Save(Reply(DialogResult.No))
         Assert.Equal({"Please fill in the required data.", "The Unit of Measure 'XX' is invalid or inactive.", "The Unit of Measure 'OLD' is invalid or inactive.",
                       "The item code 'C1' already exists.", "The item name: 'Chair' is already exist. Do you want to continue save this name?"}, Messages)
