@@ -34,7 +34,8 @@ else
   load_db "$FA_TEST_DB"
   PKGS="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')"
   set +e
-  mono "$PKGS/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}" | tee /tmp/fa_tests.log
+  # A home of its own, so the file dialogs start from Mono's defaults, not a folder remembered from before.
+  HOME="$(mktemp -d)" mono "$PKGS/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}" | tee /tmp/fa_tests.log
   RC=${PIPESTATUS[0]}
   # The plain closing line: N passed, N failed.
   sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' /tmp/fa_tests.log | tail -1 |
