@@ -20,22 +20,20 @@ mkdir -p /tmp/fa_img
 
 dotnet build FixedAsset.sln -c Release -nologo -v q
 export MONO_IOMAP=all
-if [ -z "${DISPLAY:-}" ]; then
-  export DISPLAY=:99
-  [ -e /tmp/.X11-unix/X99 ] || (Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &)
-  for i in $(seq 1 20); do [ -e /tmp/.X11-unix/X99 ] && break; sleep 0.5; done
-fi
+# Without a display the program runs on a virtual one.
+X=()
+[ -n "${DISPLAY:-}" ] || X=(xvfb-run -a -s "-screen 0 1280x1024x24")
 
 if [ "$MODE" = start ]; then
   mysql -e "USE fa" 2>/dev/null || load_db fa
-  exec mono Main/bin/Release/Main.exe
+  exec "${X[@]}" mono Main/bin/Release/Main.exe
 else
   export FA_TEST_DB="${FA_TEST_DB:-fa_test}"
   load_db "$FA_TEST_DB"
   PKGS="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')"
   set +e
   # A home of its own, so the file dialogs start from Mono's defaults, not a folder remembered from before.
-  HOME="$(mktemp -d)" mono "$PKGS/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}" | tee /tmp/fa_tests.log
+  HOME="$(mktemp -d)" "${X[@]}" mono "$PKGS/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/tests.dll -parallel none "${@:2}" | tee /tmp/fa_tests.log
   RC=${PIPESTATUS[0]}
   # The plain closing line: N passed, N failed.
   sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' /tmp/fa_tests.log | tail -1 |
