@@ -322,14 +322,20 @@ Public Module CustomModule
     Public Function SysInUsed(ModuleName As String, Id As String) As Boolean
         Dim Used As Boolean = False
         If ModuleName = "MT_ITE" Then
-            For Each R As DataRow In GetTable("information_schema.COLUMNS C JOIN information_schema.TABLES T USING (TABLE_SCHEMA, TABLE_NAME)", "C.TABLE_NAME", Nothing, {"C.TABLE_SCHEMA", "=", New MySqlConnectionStringBuilder(ConnectionString).Database, "AND", "C.COLUMN_NAME", "=", "var_itemid", "AND", "T.TABLE_TYPE", "=", "BASE TABLE"}).Rows
-                Used = Used OrElse GetTable(R(0), "var_itemid", Nothing, {"var_itemid", "=", Id}, Nothing, 1).Rows.Count > 0
+            For Each T As String In TablesWithColumn("var_itemid")
+                Used = Used OrElse GetTable(T, "var_itemid", Nothing, {"var_itemid", "=", Id}, Nothing, 1).Rows.Count > 0
             Next
         ElseIf ModuleName = "MT_ITE_GRO" Then
             Used = GetTable("ame_mt_ite", "var_id", Nothing, {"var_groupid", "=", Id}, Nothing, 1).Rows.Count > 0
         End If
         If Used Then MsgBox(String.Format("'{0}' is in use and cannot be deleted.", Id), MsgBoxStyle.Exclamation, AppMsg)
         Return Used
+    End Function
+
+    ''' <summary>The base tables (not views) of the database that have the column.</summary>
+    Public Function TablesWithColumn(Column As String) As List(Of String)
+        Return GetTable("information_schema.COLUMNS C JOIN information_schema.TABLES T USING (TABLE_SCHEMA, TABLE_NAME)", "C.TABLE_NAME", Nothing, {"C.TABLE_SCHEMA", "=", New MySqlConnectionStringBuilder(ConnectionString).Database, "AND", "C.COLUMN_NAME", "=", Column, "AND", "T.TABLE_TYPE", "=", "BASE TABLE"}).
+            Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList
     End Function
 
     ''' <summary>True (with a message) when the user lacks the right.</summary>

@@ -59,16 +59,9 @@ Public Class MT_CHA_KEY
     ''' </summary>
     Public Sub ChangeKey(OldID As String, NewID As String)
         Dim Table = Param(0), RefCol = Param(1)
+        Dim Refs As List(Of String) = TablesWithColumn(RefCol)
         Using Cn As New MySqlConnection(ConnectionString)
             Cn.Open()
-            ' Base tables (views excluded) of the current database with a column RefCol.
-            Dim Refs As New List(Of String)
-            Using Cmd As New MySqlCommand("SELECT C.TABLE_NAME FROM information_schema.COLUMNS C JOIN information_schema.TABLES T ON T.TABLE_SCHEMA = C.TABLE_SCHEMA AND T.TABLE_NAME = C.TABLE_NAME WHERE C.TABLE_SCHEMA = DATABASE() AND T.TABLE_TYPE = 'BASE TABLE' AND C.COLUMN_NAME = @C", Cn)
-                Cmd.Parameters.AddWithValue("@C", RefCol)
-                Using R = Cmd.ExecuteReader()
-                    While R.Read() : Refs.Add(R.GetString(0)) : End While
-                End Using
-            End Using
             Using Tr = Cn.BeginTransaction()
                 Dim Run = Sub(Tb As String, Col As String, Extra As String)
                               Using Cmd As New MySqlCommand("UPDATE `" & Tb & "` SET `" & Col & "` = @N WHERE `" & Col & "` = @O" & If(Extra = "", "", " AND " & Extra), Cn, Tr)
