@@ -44,7 +44,10 @@ Public Class DIALOG
         If e.RowIndex >= 0 Then Pick()
     End Sub
 
-    Private Sub dgv_KeyDown(sender As Object, e As KeyEventArgs) Handles dgv.KeyDown
-        If e.KeyCode = Keys.Enter Then e.Handled = True : Pick()
-    End Sub
+    ''' <summary>Enter in the list picks before the grid sees it: Mono's grid would first move to the next row.</summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        If keyData <> Keys.Enter OrElse Not dgv.Focused Then Return MyBase.ProcessCmdKey(msg, keyData)
+        Pick()
+        Return True
+    End Function
 End Class

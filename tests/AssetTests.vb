@@ -123,6 +123,17 @@ Public Class AssetTests
     End Sub
 
     <Fact>
+    Public Sub EnterInALookUpTakesTheHighlightedRow()
+        Sql("INSERT INTO ame_mt_uom (var_id, var_name) VALUES ('PCS', 'Pieces'), ('SET', 'Set')")
+        OpenAsset(True)
+        For Each U As String In {"EA", "PCS", "SET"}
+            W.T_UOM.Text = "" : OnModal(PressEnter(U)) : W.B_UOM.PerformClick()
+            Assert.Equal(U, W.T_UOM.Text)
+        Next
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub LookUpsFillTheirFields()
         Group()
         OpenAsset(True)

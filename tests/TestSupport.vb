@@ -98,6 +98,19 @@ Public Module TestSupport
                End Sub
     End Function
 
+    ''' <summary>An answer for a look-up DIALOG as the keyboard gives it: the row whose first cell is Code made current, as a
+    ''' click does, then an Enter key message posted to the list, which the message loop runs through the form's key processing.</summary>
+    Public Function PressEnter(Code As String) As Action(Of Form)
+        Return Sub(Frm)
+                   Dim Dgv As DataGridView = CType(Frm, DIALOG).dgv
+                   Dgv.Focus()
+                   Dgv.CurrentCell = Dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = Code).Cells(0)
+                   Dim Forms = GetType(Form).Assembly, Msg = Forms.GetType("System.Windows.Forms.Msg")
+                   Forms.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IntPtr), Msg, GetType(IntPtr), GetType(IntPtr)}, Nothing) _
+                      .Invoke(Nothing, {Dgv.Handle, [Enum].ToObject(Msg, &H100), New IntPtr(Keys.Enter), IntPtr.Zero}) ' WM_KEYDOWN
+               End Sub
+    End Function
+
     Public Function MessageText(Frm As Form) As String
         Dim Fld = Frm.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Return If(Fld Is Nothing, Frm.Text, CStr(Fld.GetValue(Frm)))
