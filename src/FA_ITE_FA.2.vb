@@ -212,6 +212,7 @@ Partial Public Class FA_ITE_FA
             ' T_PIC holds var_img. UploadFile is True only when the stored image file exists.
             If T_PIC.Text.Trim = "" Then
                 P_PIC.ImageLocation = Nothing
+                P_PIC.Image = Nothing
                 UploadFile = False
             Else
                 Dim FileName As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0)
@@ -230,6 +231,7 @@ Partial Public Class FA_ITE_FA
                     UploadFile = True
                 Else
                     P_PIC.ImageLocation = Nothing
+                    P_PIC.Image = Nothing
                     UploadFile = False
                 End If
             End If

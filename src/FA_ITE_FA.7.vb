@@ -71,6 +71,7 @@ Partial Public Class FA_ITE_FA
             Else
                 ' A location whose file no longer exists is cleared.
                 P_PIC.ImageLocation = Nothing
+                P_PIC.Image = Nothing
             End If
         Catch ex As Exception
         End Try
@@ -84,6 +85,7 @@ Partial Public Class FA_ITE_FA
         If DirectoryExists(PATH) Then My.Computer.FileSystem.DeleteDirectory(PATH, FileIO.DeleteDirectoryOption.DeleteAllContents)
 
         pic.ImageLocation = Nothing
+        pic.Image = Nothing
         UploadFile = False
     End Sub
 #End Region

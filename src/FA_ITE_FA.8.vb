@@ -82,6 +82,7 @@ Partial Public Class FA_ITE_FA
                 ' with no pending upload.
                 UploadFile = False
                 P_PIC.ImageLocation = Nothing
+                P_PIC.Image = Nothing
 
             ElseIf sender Is M_SAVE Then
                 Try

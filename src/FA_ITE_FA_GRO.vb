@@ -149,6 +149,7 @@ Public Class FA_ITE_FA_GRO
                 Process.Start(P_PIC.ImageLocation, False)
             Else
                 P_PIC.ImageLocation = Nothing
+                P_PIC.Image = Nothing
             End If
         Catch ex As Exception
 
@@ -164,6 +165,7 @@ Public Class FA_ITE_FA_GRO
         Dim Dir_Img As String = Application.StartupPath & "\File\IMG\MT_ITE_GRO"
         If DirectoryExists(Dir_Img) Then My.Computer.FileSystem.DeleteDirectory(Dir_Img, FileIO.DeleteDirectoryOption.DeleteAllContents)
         S.ImageLocation = Nothing
+        S.Image = Nothing
         UploadFile = False
     End Sub
 
@@ -255,6 +257,7 @@ Public Class FA_ITE_FA_GRO
                                                                 End Sub)
             UploadFile = False
             P_PIC.ImageLocation = Nothing
+            P_PIC.Image = Nothing
         ElseIf sender Is M_SAVE Then
             Try
                 If M_SAVE.Tag = "" Then
@@ -641,6 +644,7 @@ Public Class FA_ITE_FA_GRO
         Next
         If T_PIC.Text.Trim = "" Then
             P_PIC.ImageLocation = Nothing
+            P_PIC.Image = Nothing
             UploadFile = False
         Else
             ' The stored picture is copied into staging as "1" plus its extension, and UploadFile
@@ -659,6 +663,7 @@ Public Class FA_ITE_FA_GRO
                 ' A file named in var_img but missing on disk clears the picture, so the next save
                 ' writes an empty var_img.
                 P_PIC.ImageLocation = Nothing
+                P_PIC.Image = Nothing
                 UploadFile = False
             End If
         End If

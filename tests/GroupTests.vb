@@ -186,5 +186,6 @@ Public Class GroupTests
             Assert.Equal(Color.White.ToArgb, Thumb.GetPixel(0, 0).ToArgb)
         End Using
         Assert.Equal({"The asset group 'PIC' has been saved."}, Messages)
+        Frm.M_NEW.PerformClick() : Assert.Null(Frm.P_PIC.Image)
     End Sub
 End Class
