@@ -54,8 +54,8 @@ Public Class MT_CHA_KEY
 
     ''' <summary>
     ''' Renames OldID to NewID in Param(0), in every base table of the database having a column
-    ''' Param(1), and for an item in its FA, schedule and unit rows, account links and option
-    ''' values; all or nothing.
+    ''' Param(1), and for an item in its FA, schedule and unit rows, account links, option
+    ''' values and attachment folder; all or nothing.
     ''' </summary>
     Public Sub ChangeKey(OldID As String, NewID As String)
         Dim Table = Param(0), RefCol = Param(1)
@@ -80,6 +80,9 @@ Public Class MT_CHA_KEY
                     Run("ame_mt_acc_set", "var_groupid", "var_type NOT LIKE '%-GRO'")
                     ' Option values of the item window (saved with FIELD_FORM.REG_ITEM).
                     Run("ame_sys_opt_value", "var_recid", "int_form = " & CInt(FIELD_FORM.REG_ITEM))
+                    ' Its attachment folder follows the key; a failed move leaves the rows as they were.
+                    Dim Files = MT_UPLOAD.AttachFolder("MT_ITE", OldID)
+                    If IO.Directory.Exists(Files) Then IO.Directory.Move(Files, MT_UPLOAD.AttachFolder("MT_ITE", NewID))
                 End If
                 Tr.Commit()
             End Using

@@ -28,13 +28,17 @@ Public Class MT_UPLOAD
         CancelButton = B_CLOSE
     End Sub
 
-    ''' <summary>IMG_PATH\module\id.</summary>
     Private ReadOnly Property Folder As String
         Get
-            Dim Root As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0)
-            Return Path.Combine(Root, Param(0), Param(1))
+            Return AttachFolder(Param(0), Param(1))
         End Get
     End Property
+
+    ''' <summary>IMG_PATH\module\id.</summary>
+    Friend Shared Function AttachFolder(Module_ As String, ID As String) As String
+        Dim Root As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0)
+        Return Path.Combine(Root, Module_, ID)
+    End Function
 
     ''' <summary>Copies Source into the folder (created when missing).</summary>
     Public Sub AddFile(Source As String)

@@ -23,6 +23,8 @@ Public Class DialogTests
         Asset("A1", "Truck")
         Asset("A2", "Van")
         Sql("INSERT INTO ame_mt_ite_fa_sd (var_id, dat_month, dou_depre) VALUES ('A1', '2024-01-31', 100)")
+        Directory.CreateDirectory(Path.Combine(ImgPath, "MT_ITE", "A1"))
+        File.WriteAllText(Path.Combine(ImgPath, "MT_ITE", "A1", "deed.txt"), "x")
         Dim Frm = Open(Of Lib6.FA_ITE_FA)(Function(m) m.M_FA)
         Frm.B_F.PerformClick()
         Assert.Equal("A1", Frm.T_ID.Text)
@@ -39,6 +41,8 @@ Public Class DialogTests
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM ame_mt_ite WHERE var_id = 'A1'"))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM ame_mt_ite_fa_sd WHERE var_id = 'B1'"))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM ame_mt_ite_uom WHERE var_id = 'B1'"))
+        Assert.True(File.Exists(Path.Combine(ImgPath, "MT_ITE", "B1", "deed.txt")) And Not Directory.Exists(Path.Combine(ImgPath, "MT_ITE", "A1")))
+        Assert.NotNull(Frm.M_ATTACH.Image)
     End Sub
 
     <Fact>
