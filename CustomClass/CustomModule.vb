@@ -408,9 +408,13 @@ Public Module CustomModule
         Next
     End Sub
 
-    ''' <summary>Blank placeholder art.</summary>
+    ''' <summary>Blank placeholder art: a plain light-grey square, as src/Resources/blank.png.</summary>
     Public Function Placeholder(Size As Integer) As Bitmap
-        Return New Bitmap(Size, Size)
+        Dim Bmp As New Bitmap(Size, Size)
+        Using G = Graphics.FromImage(Bmp)
+            G.Clear(Color.LightGray)
+        End Using
+        Return Bmp
     End Function
 
     Public Sub MyIcon(Frm As Form)

@@ -7,6 +7,7 @@ Partial Class FA_ITE_FA
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Me.MAIN = New System.Windows.Forms.MenuStrip()
         Me.M_NEW = New System.Windows.Forms.ToolStripMenuItem()
         Me.M_SAVE = New System.Windows.Forms.ToolStripMenuItem()
@@ -109,6 +110,9 @@ Partial Class FA_ITE_FA
         Me.D_DT = New System.Windows.Forms.DateTimePicker()
         Me.B_SEARCH = New System.Windows.Forms.Button()
         Me.DGV5 = New CustomClass.CustomDataGridView()
+        Me.DGV5_LOCATION = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DGV5_QTY_OH = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DGV5_BALANCE = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DGV7 = New CustomClass.CustomDataGridView()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.C_LIST2 = New System.Windows.Forms.CheckedListBox()
@@ -150,6 +154,7 @@ Partial Class FA_ITE_FA
         '
         'MAIN
         '
+        Me.MAIN.AllowMerge = False
         Me.MAIN.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.M_NEW, Me.M_SAVE, Me.M_DELETE, Me.M_COPY, Me.M_KEY, Me.M_ATTACH, Me.M_IMPORT, Me.M_EXPORT, Me.MS_CLOSE})
         Me.MAIN.Location = New System.Drawing.Point(0, 0)
         Me.MAIN.Name = "MAIN"
@@ -1003,6 +1008,7 @@ Partial Class FA_ITE_FA
         '
         Me.DGV5.AllowUserToAddRows = False
         Me.DGV5.AllowUserToDeleteRows = False
+        Me.DGV5.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DGV5_LOCATION, Me.DGV5_QTY_OH, Me.DGV5_BALANCE})
         Me.DGV5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DGV5.Location = New System.Drawing.Point(0, 0)
         Me.DGV5.Name = "DGV5"
@@ -1010,6 +1016,32 @@ Partial Class FA_ITE_FA
         Me.DGV5.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV5.Size = New System.Drawing.Size(568, 414)
         Me.DGV5.TabIndex = 36
+        '
+        'DGV5_LOCATION
+        '
+        Me.DGV5_LOCATION.DataPropertyName = "var_location"
+        Me.DGV5_LOCATION.HeaderText = "Location Code"
+        Me.DGV5_LOCATION.Name = "DGV5_LOCATION"
+        Me.DGV5_LOCATION.ReadOnly = True
+        '
+        'DGV5_QTY_OH
+        '
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        Me.DGV5_QTY_OH.DataPropertyName = "dou_qty_oh"
+        Me.DGV5_QTY_OH.DefaultCellStyle = DataGridViewCellStyle1
+        Me.DGV5_QTY_OH.HeaderCell.Style = DataGridViewCellStyle1
+        Me.DGV5_QTY_OH.HeaderText = "Qty on Hand"
+        Me.DGV5_QTY_OH.Name = "DGV5_QTY_OH"
+        Me.DGV5_QTY_OH.ReadOnly = True
+        '
+        'DGV5_BALANCE
+        '
+        Me.DGV5_BALANCE.DataPropertyName = "dou_balance"
+        Me.DGV5_BALANCE.DefaultCellStyle = DataGridViewCellStyle1
+        Me.DGV5_BALANCE.HeaderCell.Style = DataGridViewCellStyle1
+        Me.DGV5_BALANCE.HeaderText = "Balance"
+        Me.DGV5_BALANCE.Name = "DGV5_BALANCE"
+        Me.DGV5_BALANCE.ReadOnly = True
         '
         'DGV7
         '
@@ -1291,4 +1323,7 @@ Partial Class FA_ITE_FA
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents D_DF1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents C_LIST2 As System.Windows.Forms.CheckedListBox
+    Friend WithEvents DGV5_LOCATION As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGV5_QTY_OH As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGV5_BALANCE As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class
