@@ -42,10 +42,11 @@ Partial Public Class FA_ITE_FA
 
         Dim diag As New OpenFileDialog With {.Filter = "(Image Files)|*.jpg;*.jpeg;*.jpe;*.png;*.bmp;*.gif;*.ico|JPEG |*.jpg;*.jpeg;*.jpe|PNG |*.png|BMP |*.bmp|GIF |*.gif|ICO |*.ico"}
         If diag.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim P_DIR As String = Application.StartupPath & "\File\IMG\MT_ITE"
+            ' Full path, so that it compares with the folder of the chosen file.
+            Dim P_DIR As String = Path.GetFullPath(Application.StartupPath & "\File\IMG\MT_ITE")
             ' Each attach wipes and recreates the working folder, so it holds at most one item
-            ' picture at a time.
-            If DirectoryExists(P_DIR) Then My.Computer.FileSystem.DeleteDirectory(P_DIR, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            ' picture at a time; a picture chosen from the folder itself is kept.
+            If DirectoryExists(P_DIR) AndAlso Not Path.GetDirectoryName(diag.FileName) = P_DIR Then My.Computer.FileSystem.DeleteDirectory(P_DIR, FileIO.DeleteDirectoryOption.DeleteAllContents)
             My.Computer.FileSystem.CreateDirectory(P_DIR)
 
             If Not Path.GetDirectoryName(diag.FileName) = P_DIR Then

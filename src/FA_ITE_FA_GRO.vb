@@ -110,8 +110,8 @@ Public Class FA_ITE_FA_GRO
 
     ''' <summary>
     ''' A picture is staged locally as "1" plus its extension, and the staging folder is emptied
-    ''' first so it holds one file at most. The configured IMG_PATH directory must exist even though
-    ''' the file is not copied there until Save.
+    ''' first (unless the picture comes from it) so it holds one file at most. The configured
+    ''' IMG_PATH directory must exist even though the file is not copied there until Save.
     ''' </summary>
     Sub MyAttachCTMS_Click(sender As Object, e As EventArgs) Handles CTMS_ATTACH.Click
 
@@ -120,8 +120,8 @@ Public Class FA_ITE_FA_GRO
             Dim Dlg As New OpenFileDialog
             Dlg.Filter = "(Image Files)|*.jpg;*.jpeg;*.jpe;*.png;*.bmp;*.gif;*.ico|JPEG |*.jpg;*.jpeg;*.jpe|PNG |*.png|BMP |*.bmp|GIF |*.gif|ICO |*.ico"
             If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim Dir_Img As String = Application.StartupPath & "\File\IMG\MT_ITE_GRO"
-                If DirectoryExists(Dir_Img) Then My.Computer.FileSystem.DeleteDirectory(Dir_Img, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                Dim Dir_Img As String = Path.GetFullPath(Application.StartupPath & "\File\IMG\MT_ITE_GRO")
+                If DirectoryExists(Dir_Img) AndAlso Path.GetDirectoryName(Dlg.FileName) <> Dir_Img Then My.Computer.FileSystem.DeleteDirectory(Dir_Img, FileIO.DeleteDirectoryOption.DeleteAllContents)
                 My.Computer.FileSystem.CreateDirectory(Dir_Img)
                 If Path.GetDirectoryName(Dlg.FileName) <> Dir_Img Then
                     Dir_Img = Dir_Img & "\1" & Path.GetExtension(Dlg.FileName)

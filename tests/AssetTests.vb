@@ -209,6 +209,8 @@ Public Class AssetTests
         OpenAsset(True)
         W.T_NAME_EN.Text = "Desk" : W.T_UOM.Text = "EA"
         MenuKey(W.P_PIC) : Click(W.CTMS_ATTACH, Choose(Png))
+        ' Choosing the picture already attached keeps it.
+        MenuKey(W.P_PIC) : Click(W.CTMS_ATTACH, Choose(W.P_PIC.ImageLocation)) : Assert.True(IO.File.Exists(W.P_PIC.ImageLocation))
         Save(OK)
         Assert.Equal("MT_ITE-00001.png", Q("SELECT var_img FROM ame_mt_ite"))
         Assert.True(IO.File.Exists(ImgPath & "/MT_ITE/MT_ITE-00001.png") And IO.File.Exists(ImgPath & "/MT_ITE/thumb/MT_ITE-00001.png"))
