@@ -167,7 +167,7 @@ Partial Public Class FA_ITE_FA
                         T_ID.Text = CLS.ID
 
                         'Enable Menu
-                        EnableCtrl(True, M_DELETE, M_ATTACH, M_COPY_1, M_COPY_2)
+                        EnableCtrl(True, M_DELETE, M_ATTACH, M_COPY_1, M_COPY_2, M_KEY)
 
                         MyLog(ModuleType.REG_ITEM, ActionType.SAVE, CLS.ID)
                         Loading_Message(MSG_TYPE.INFORM, MSG_KEY.SAVE, {"item", CLS.ID})
