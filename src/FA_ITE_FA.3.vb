@@ -131,6 +131,7 @@ Partial Public Class FA_ITE_FA
                     ' Delete, attach, copy and key stay disabled until the copied data is saved.
                     EnableCtrl(False, M_DELETE, M_ATTACH, M_COPY_1, M_KEY)
                 End If
+                .Dispose()
             End With
 
         Catch ex As Exception
@@ -201,6 +202,7 @@ Partial Public Class FA_ITE_FA
                             End If
 
                         End If
+                        .Dispose()
                     End With
             End Select
 

@@ -38,6 +38,7 @@ Partial Public Class FA_ITE_FA
                         ARR_INDEX(45) = INDEX_NUM("ame_mt_ite_fa", ROW.Cells(0).Value, "")
                         B_N.PerformClick()
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_ITE_GRO Then
@@ -82,6 +83,7 @@ Partial Public Class FA_ITE_FA
                             End Select
                         Next
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_UOM Then
@@ -95,6 +97,7 @@ Partial Public Class FA_ITE_FA
                         Dim ROW As DataGridViewRow = .dgv.SelectedRows(0)
                         T_UOM.Text = ROW.Cells(0).Value
                     End If
+                    .Dispose()
                 End With
             ElseIf sender Is B_VEN Then
                 Dim DIA As New DIALOG
@@ -106,6 +109,7 @@ Partial Public Class FA_ITE_FA
                         Dim ROW As DataGridViewRow = .dgv.SelectedRows(0)
                         T_VEN.Text = ROW.Cells(0).Value
                     End If
+                    .Dispose()
                 End With
             ElseIf sender Is B_IC Then
 
@@ -119,6 +123,7 @@ Partial Public Class FA_ITE_FA
                         T_IC.Text = ROW.Cells(0).Value
                         T_IC_NAME.Text = NullOK(ROW.Cells(1).Value)
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_AD Then
@@ -133,6 +138,7 @@ Partial Public Class FA_ITE_FA
                         T_AD.Text = ROW.Cells(0).Value
                         T_AD_NAME.Text = NullOK(ROW.Cells(1).Value)
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_DE Then
@@ -147,6 +153,7 @@ Partial Public Class FA_ITE_FA
                         T_DE.Text = ROW.Cells(0).Value
                         T_DE_NAME.Text = NullOK(ROW.Cells(1).Value)
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_LOC Then
@@ -160,6 +167,7 @@ Partial Public Class FA_ITE_FA
                         Dim ROW As DataGridViewRow = .dgv.SelectedRows(0)
                         T_LOC.Text = ROW.Cells(0).Value
                     End If
+                    .Dispose()
                 End With
 
             ElseIf sender Is B_SEARCH Then

@@ -63,6 +63,7 @@ Partial Public Class FA_ITE_FA
             pic.ImageLocation = P_DIR
             UploadFile = True
         End If
+        diag.Dispose()
     End Sub
 
     Public Sub MyAttachPic_Click(ByVal sender As Object, ByVal e As EventArgs) Handles P_PIC.Click, CTMS_OPEN.Click

@@ -134,6 +134,7 @@ Public Class FA_ITE_FA_GRO
                 S.ImageLocation = Dir_Img
                 UploadFile = True
             End If
+            Dlg.Dispose()
         Else
             MsgBox("Directory not found.", MsgBoxStyle.Exclamation, AppMsg)
         End If
@@ -387,6 +388,7 @@ Public Class FA_ITE_FA_GRO
                             T_IC_NAME.Text = .Cells(1).Value
                         End With
                     End If
+                    .Dispose()
                 End With
             ElseIf sender Is B_AD Then
                 Dim Dia As New DIALOG
@@ -400,6 +402,7 @@ Public Class FA_ITE_FA_GRO
                             T_AD_NAME.Text = .Cells(1).Value
                         End With
                     End If
+                    .Dispose()
                 End With
             ElseIf sender Is B_DE Then
                 Dim Dia As New DIALOG
@@ -413,6 +416,7 @@ Public Class FA_ITE_FA_GRO
                             T_DE_NAME.Text = .Cells(1).Value
                         End With
                     End If
+                    .Dispose()
                 End With
             ElseIf sender Is B_ID Then
                 Dim Dia As New DIALOG
@@ -426,6 +430,7 @@ Public Class FA_ITE_FA_GRO
                             B_N.PerformClick()
                         End With
                     End If
+                    .Dispose()
                 End With
             End If
 
