@@ -8,7 +8,6 @@ Public Class AssetTests
 
     Private W As FA_ITE_FA ' the window
     Private ReadOnly OK As Action(Of Form) = Reply(DialogResult.OK)
-    Private Const NP = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     Private Sub OpenAsset(Optional NewAsset As Boolean = False)
         W = Open(Of FA_ITE_FA)(Function(m) m.M_FA)
@@ -185,20 +184,6 @@ Public Class AssetTests
         Assert.Equal("EA L1,EA L1,EA L1", Q("SELECT GROUP_CONCAT(var_uomid, ' ', var_location) FROM ame_mt_ite JOIN ame_mt_ite_fa USING (var_id)"))
         Assert.Equal("1 1 3 1 1 1 3 1", Rows("MT_ITE-00001") & " " & Rows("MT_ITE-00002"))
     End Sub
-
-    ' The context-menu key over the control: its menu opens with the control as source.
-    Private Sub MenuKey(Ctl As Control)
-        GetType(Control).GetMethod("WndProc", NP).Invoke(Ctl, {Message.Create(Ctl.Handle, &H7B, Ctl.Handle, New IntPtr(-1))})
-    End Sub
-
-    ' Answers the file dialog as a user does: types the file name and presses Open.
-    Private Function Choose(File As String) As Action(Of Form)
-        Return Sub(Dlg)
-                   Dim Owner = Dlg.GetType.GetField("owner", NP).GetValue(Dlg)
-                   CType(GetType(FileDialog).GetField("fileNameComboBox", NP).GetValue(Owner), ComboBox).Text = File
-                   CType(GetType(FileDialog).GetField("openSaveButton", NP).GetValue(Owner), Button).PerformClick()
-               End Sub
-    End Function
 
     <Fact>
     Public Sub PictureIsAttachedSavedWithAThumbnailShownAgainAndRemoved()

@@ -167,22 +167,10 @@ Public Class GroupTests
         Dim Frm = OpenGroup()
         Frm.M_NEW.PerformClick()
         Frm.T_ID.Text = "PIC" : Frm.T_NAME.Text = "Pictured"
-        ' The file dialog: type the file's name and press Open.
-        Dim Choose = Function(File As String) Sub(D As Form)
-                                                  Dim Dlg = D.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(D)
-                                                  Dim Field = Function(N As String) Dlg.GetType.BaseType.GetField(N, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
-                                                  CType(Field("fileNameComboBox"), ComboBox).Text = File
-                                                  CType(Field("openSaveButton"), Button).PerformClick()
-                                              End Sub
-        ' The picture's context menu, as the context-menu key opens it (so it knows its source control).
-        Dim Attach = Sub(File As String)
-                         OnModal(Choose(File))
-                         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm.P_PIC, {Message.Create(Frm.P_PIC.Handle, &H7B, Frm.P_PIC.Handle, New IntPtr(-1))})
-                         Frm.CTMS_ATTACH.PerformClick()
-                     End Sub
-        Attach(Src)
+        MenuKey(Frm.P_PIC) : OnModal(Choose(Src)) : Frm.CTMS_ATTACH.PerformClick()
         ' Choosing the picture already attached keeps it.
-        Attach(Frm.P_PIC.ImageLocation) : Assert.True(IO.File.Exists(Frm.P_PIC.ImageLocation))
+        MenuKey(Frm.P_PIC) : OnModal(Choose(Frm.P_PIC.ImageLocation)) : Frm.CTMS_ATTACH.PerformClick()
+        Assert.True(IO.File.Exists(Frm.P_PIC.ImageLocation))
         OnModal(Reply(DialogResult.OK))
         Frm.M_SAVE.PerformClick()
         Assert.Equal("PIC.png", Scalar("SELECT var_img FROM ame_mt_ite_gro WHERE var_id = 'PIC'"))

@@ -14,6 +14,7 @@ Public Module TestSupport
     Private ReadOnly Answering As New HashSet(Of Form)
     Private WithEvents Ticker As Timer
     Private TickerThread As Threading.Thread
+    Private Const NP = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     ''' <summary>Points the program at the test database as ADMIN and empties the data that tests insert.</summary>
     Public Sub Reset()
@@ -78,6 +79,20 @@ Public Module TestSupport
             Ticker.Start()
         End If
     End Sub
+
+    ''' <summary>The context-menu key over the control: its menu opens with the control as source.</summary>
+    Public Sub MenuKey(Ctl As Control)
+        GetType(Control).GetMethod("WndProc", NP).Invoke(Ctl, {Message.Create(Ctl.Handle, &H7B, Ctl.Handle, New IntPtr(-1))})
+    End Sub
+
+    ''' <summary>An answer to a file dialog, as a user gives it: types the file name and presses Open.</summary>
+    Public Function Choose(File As String) As Action(Of Form)
+        Return Sub(Dlg)
+                   Dim Owner = Dlg.GetType.GetField("owner", NP).GetValue(Dlg)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", NP).GetValue(Owner), ComboBox).Text = File
+                   CType(GetType(FileDialog).GetField("openSaveButton", NP).GetValue(Owner), Button).PerformClick()
+               End Sub
+    End Function
 
     ''' <summary>An answer that records a message box's text and closes it with the reply.</summary>
     Public Function Reply(Result As DialogResult) As Action(Of Form)
