@@ -113,7 +113,7 @@ Partial Public Class FA_ITE_FA
 
                     ' The copied record's index is set just before the B_N click and reset to -1
                     ' right after. Only that one navigation uses it.
-                    ARR_INDEX(45) = INDEX_NUM("ame_mt_ite_fa", dtr.Cells(0).Value, "")
+                    ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = INDEX_NUM("ame_mt_ite_fa", dtr.Cells(0).Value, "")
                     B_N.PerformClick()
                     ' If the id that was on screen already exists, the copy overwrites that record
                     ' as an update. Otherwise it becomes a new record.
@@ -124,7 +124,7 @@ Partial Public Class FA_ITE_FA
                         Me.T_ID.Text = "***NEW***"
                         M_SAVE.Tag = ""
                     End If
-                    ARR_INDEX(45) = -1
+                    ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = -1
 
                     MyEnable(True)
 
@@ -143,7 +143,7 @@ Partial Public Class FA_ITE_FA
         ' record.
         Me.T_ID.Text = "***NEW***"
         M_SAVE.Tag = ""
-        ARR_INDEX(45) = -1
+        ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = -1
         MyEnable(True)
         EnableCtrl(False, M_DELETE, M_ATTACH, M_COPY_1, M_KEY)
     End Sub

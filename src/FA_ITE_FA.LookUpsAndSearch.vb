@@ -35,7 +35,7 @@ Partial Public Class FA_ITE_FA
                         ' This does not fill T_ID. It stores the chosen item's index in slot 45 of
                         ' ARR_INDEX and leaves loading to the click handler of B_N, so that slot
                         ' must stay in step with it.
-                        ARR_INDEX(45) = INDEX_NUM("ame_mt_ite_fa", ROW.Cells(0).Value, "")
+                        ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = INDEX_NUM("ame_mt_ite_fa", ROW.Cells(0).Value, "")
                         B_N.PerformClick()
                     End If
                     .Dispose()

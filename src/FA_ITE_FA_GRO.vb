@@ -244,7 +244,7 @@ Public Class FA_ITE_FA_GRO
             M_ATTACH.Image = Nothing
             ' Resets the browse position that the B_ID and T_ID lookups set before B_N loads a
             ' record.
-            ARR_INDEX(46) = -1
+            ARR_INDEX(OFFSET.MT_ITE_GRO) = -1
             T_ID.Focus()
             ' Prefills the inventory account from the general settings row of Type "IC". Column 1
             ' holds the code and column 2 the name.
@@ -320,7 +320,7 @@ Public Class FA_ITE_FA_GRO
             EnableCtrl(True, M_SAVE)
             M_SAVE.Tag = ""
             T_ID.Text &= "_Copy"
-            ARR_INDEX(46) = -1
+            ARR_INDEX(OFFSET.MT_ITE_GRO) = -1
             T_ID.Focus()
         ElseIf sender Is M_ATTACH Then
             ' Attachments are kept per group under "MT_ITE_GRO\<code>". MyAttachFile refreshes the
@@ -426,7 +426,7 @@ Public Class FA_ITE_FA_GRO
                     .Pro_Param.Add("FALSE")
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         With DirectCast(.dgv, DataGridView).SelectedRows(0)
-                            ARR_INDEX(46) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
+                            ARR_INDEX(OFFSET.MT_ITE_GRO) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
                             B_N.PerformClick()
                         End With
                     End If
@@ -548,7 +548,7 @@ Public Class FA_ITE_FA_GRO
                         T_DE.Text = .Cells(0).Value
                         T_DE_NAME.Text = .Cells(1).Value
                     Case CTRL_KEYPRESS.T_ID
-                        ARR_INDEX(46) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
+                        ARR_INDEX(OFFSET.MT_ITE_GRO) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
                         B_N.PerformClick()
                         A.Close()
                 End Select
