@@ -17,7 +17,7 @@ Partial Public Class FA_ITE_FA
                 Case CTRL_KEYPRESS.T_ID
                     ' The value for the chosen item ID is stored before B_N's click handler runs,
                     ' so that handler can read it.
-                    ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = INDEX_NUM("ame_mt_ite_fa", CStr(r.Cells(0).Value), "")
+                    ARR_INDEX(INDEX_TYPE.TB_ITEM_FA) = INDEX_NUM("ame_mt_ite_fa", r.Cells(0).Value, "")
                     B_N.PerformClick()
                     F.Close()
                 Case CTRL_KEYPRESS.T_ITE_GRO

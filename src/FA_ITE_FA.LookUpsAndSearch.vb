@@ -226,7 +226,7 @@ Partial Public Class FA_ITE_FA
                 Dim LIST_ITEM As New List(Of String)
                 ' CheckedItems is cast to String, so C_LIST2 must contain plain strings or the
                 ' cast throws. Empty entries are dropped.
-                CType(C_LIST2.CheckedItems, IList).Cast(Of String).Where(Function(r As String) r.Length > 0).ToList.ForEach(Sub(x As String) _
+                C_LIST2.CheckedItems.Cast(Of String).Where(Function(r As String) r.Length > 0).ToList.ForEach(Sub(x As String) _
                                                                                                                               LIST_ITEM.Add(x))
                 With DGV6
                     .DataSource = GetProcedure("AME_PRO_LOAD_MT_ITE_MOVE", _

@@ -259,7 +259,7 @@ Partial Public Class FA_ITE_FA
         ' One UOM row is always written, even when T_UOM is blank.
         Ds.Tables(1).Rows.Add(Num, T_UOM.Text.Trim, 0, 1, 1, 1, 1)
         '=================================Save to account setting tables=================================
-        Dim _Type() As String : _Type = {"IC", "FA_ACCU_DEPRE", "FA_DEPRE_EXP"}
+        Dim _Type() As String = {"IC", "FA_ACCU_DEPRE", "FA_DEPRE_EXP"}
         ' Only these three account types are deleted; other types for Num are kept. Deleting first
         ' makes the update below replace rows instead of duplicating them.
         DeleteTable("ame_mt_acc_set", "var_groupid", "=", Num, "AND", "var_type", "IN", _Type)

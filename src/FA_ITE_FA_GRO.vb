@@ -383,7 +383,7 @@ Public Class FA_ITE_FA_GRO
                     .Pro_Param.Add(T_IC.Text.Trim)
                     .Pro_Param.Add("TRUE") 'ACTIVE
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        With DirectCast(.dgv, DataGridView).SelectedRows(0)
+                        With .dgv.SelectedRows(0)
                             T_IC.Text = .Cells(0).Value
                             T_IC_NAME.Text = .Cells(1).Value
                         End With
@@ -397,7 +397,7 @@ Public Class FA_ITE_FA_GRO
                     .Pro_Param.Add(T_AD.Text.Trim)
                     .Pro_Param.Add("TRUE") 'ACTIVE
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        With DirectCast(.dgv, DataGridView).SelectedRows(0)
+                        With .dgv.SelectedRows(0)
                             T_AD.Text = .Cells(0).Value
                             T_AD_NAME.Text = .Cells(1).Value
                         End With
@@ -411,7 +411,7 @@ Public Class FA_ITE_FA_GRO
                     .Pro_Param.Add(T_DE.Text.Trim)
                     .Pro_Param.Add("TRUE") 'ACTIVE
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        With DirectCast(.dgv, DataGridView).SelectedRows(0)
+                        With .dgv.SelectedRows(0)
                             T_DE.Text = .Cells(0).Value
                             T_DE_NAME.Text = .Cells(1).Value
                         End With
@@ -425,7 +425,7 @@ Public Class FA_ITE_FA_GRO
                     .Pro_Param.Add(T_ID.Text.Trim)
                     .Pro_Param.Add("FALSE")
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        With DirectCast(.dgv, DataGridView).SelectedRows(0)
+                        With .dgv.SelectedRows(0)
                             ARR_INDEX(OFFSET.MT_ITE_GRO) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
                             B_N.PerformClick()
                         End With

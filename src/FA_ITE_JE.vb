@@ -24,7 +24,6 @@ Partial Public Class FA_ITE_JE
         End If
 
         DGV4.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c) c.SortMode = DataGridViewColumnSortMode.Programmatic)
-        Dim m_Year As Integer = Now.Year
         A_MDA = CustomClass.CustomModule.MySqlDataAdapter(New String() {"ame_gl_je_det"}, "FA_JE", New String() {}, A_DTS)
 
         AddHandler M_SAVE.Click, AddressOf SAVE_Click
@@ -243,7 +242,7 @@ Partial Public Class FA_ITE_JE
                 ' 0 and is shown as checked. Both grids must have an "Item Group ID" column.
                 Dim lstChk As Integer = (From r As DataGridViewRow In dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = True) Select NullOK(r.Cells("Item Group ID").Value).ToUpper).Count
 
-                If CInt(lstChk) = dgv.RowCount Then
+                If lstChk = dgv.RowCount Then
                     chk.Checked = True
                 Else
                     chk.Checked = False

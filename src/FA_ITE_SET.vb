@@ -23,24 +23,24 @@ Public Class FA_ITE_SET
         If A_DS.Tables(1).Rows.Count > 0 Then
             ' A_DEC_AMT_FUN sets the number of decimal places for every amount. It stays 0 when no
             ' row is returned.
-            A_DEC_AMT_FUN = A_DS.Tables(1).AsEnumerable.ElementAtOrDefault(0)("int_amt")
+            A_DEC_AMT_FUN = A_DS.Tables(1).Rows(0)("int_amt")
         End If
         If A_DS.Tables(2).Rows.Count > 0 Then
-            D_DATE_BEG.Value = A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dat_beg")
-            D_DATE_PUR.Value = A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dat_pur")
-            T_COST.Text = ToDoubleFormat(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dou_cost"), A_DEC_AMT_FUN)
-            T_SALVAGE.Text = ToDoubleFormat(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dou_salvage"), A_DEC_AMT_FUN)
-            T_DEPRE.Text = ToDoubleFormat(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dou_depre"), A_DEC_AMT_FUN)
-            C_METHOD.Text = A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("var_meth")
-            T_YEAR.Text = ToDouble(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("int_periody"), 0)
-            T_MONTH.Text = ToDouble(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("int_periodm"), 0)
+            D_DATE_BEG.Value = A_DS.Tables(2).Rows(0)("dat_beg")
+            D_DATE_PUR.Value = A_DS.Tables(2).Rows(0)("dat_pur")
+            T_COST.Text = ToDoubleFormat(A_DS.Tables(2).Rows(0)("dou_cost"), A_DEC_AMT_FUN)
+            T_SALVAGE.Text = ToDoubleFormat(A_DS.Tables(2).Rows(0)("dou_salvage"), A_DEC_AMT_FUN)
+            T_DEPRE.Text = ToDoubleFormat(A_DS.Tables(2).Rows(0)("dou_depre"), A_DEC_AMT_FUN)
+            C_METHOD.Text = A_DS.Tables(2).Rows(0)("var_meth")
+            T_YEAR.Text = ToDouble(A_DS.Tables(2).Rows(0)("int_periody"), 0)
+            T_MONTH.Text = ToDouble(A_DS.Tables(2).Rows(0)("int_periodm"), 0)
             ' Zero here means no journal entry is linked.
-            A_JID = ToDouble(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("int_jid"), 0)
-            K_OB.Checked = ToBoolean(A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("tin_ob"))
+            A_JID = ToDouble(A_DS.Tables(2).Rows(0)("int_jid"), 0)
+            K_OB.Checked = ToBoolean(A_DS.Tables(2).Rows(0)("tin_ob"))
             If K_OB.Checked Then
                 ' dat_ob is read only when the flag is set, because it is saved as DBNull
                 ' otherwise.
-                D_DATE_OB.Value = A_DS.Tables(2).AsEnumerable.ElementAtOrDefault(0)("dat_ob")
+                D_DATE_OB.Value = A_DS.Tables(2).Rows(0)("dat_ob")
             End If
         End If
         VisibleCtrl(K_OB.Checked, L_DATE_OB, P_DATE_OB, D_DATE_OB)
@@ -112,7 +112,7 @@ Public Class FA_ITE_SET
             ' Zero means no journal entry is linked yet. The next number is MAX + 1, or 1 when the
             ' table is empty. It is only reserved here by storing it in int_jid.
             If A_JID = 0 Then
-                A_JID = GetTable("ame_gl_je T1", "COALESCE(MAX(T1.int_jid), 0) + 1", Nothing, Nothing, Nothing, Nothing).AsEnumerable.ElementAtOrDefault(0)(0) '+1
+                A_JID = GetTable("ame_gl_je T1", "COALESCE(MAX(T1.int_jid), 0) + 1", Nothing, Nothing, Nothing, Nothing).Rows(0)(0) '+1
             Else
                 ' An already linked entry is sent to the posting procedure only while its status
                 ' is Posted, before the settings it depends on are overwritten.
