@@ -28,7 +28,7 @@ Partial Public Class FA_ITE_FA
                     ClearCtrl(New Control() {T_IC, T_IC_NAME, T_AD, T_AD_NAME, T_DE, T_DE_NAME}, True)
                     ' Each setting type fills one code/name pair: IC-GRO fills IC,
                     ' FA_ACCU_DEPRE-GRO fills AD, and FA_DEPRE_EXP-GRO fills DE.
-                    Dim arr() As Object = {"IC-GRO", "FA_ACCU_DEPRE-GRO", "FA_DEPRE_EXP-GRO"}
+                    Dim AccTypes() As Object = {"IC-GRO", "FA_ACCU_DEPRE-GRO", "FA_DEPRE_EXP-GRO"}
                     ' COALESCE turns NULL columns into empty strings, so assigning them to Text
                     ' never meets DBNull.
                     For Each row As DataRow In GetTable("ame_mt_acc_set T1 LEFT JOIN ame_mt_acc T2 ON T1.var_accid = T2.var_id",
@@ -36,7 +36,7 @@ Partial Public Class FA_ITE_FA
                                            Nothing,
                                            New Object() {"T1.var_groupid", "=", T_ITE_GRO.Text.Trim,
                                                          "AND",
-                                                         "T1.var_type", "IN", arr},
+                                                         "T1.var_type", "IN", AccTypes},
                                            Nothing, Nothing).Rows
                         Select Case row("var_type")
                             Case "IC-GRO"

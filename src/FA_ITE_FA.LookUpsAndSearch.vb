@@ -60,13 +60,13 @@ Partial Public Class FA_ITE_FA
                         ClearCtrl(New Control() {T_IC, T_IC_NAME, T_AD, T_AD_NAME, T_DE, T_DE_NAME}, True)
                         ' Only these three setting types are read. Each maps to one ID/name pair
                         ' of text boxes below.
-                        Dim dae() As Object = {"IC-GRO", "FA_ACCU_DEPRE-GRO", "FA_DEPRE_EXP-GRO"}
+                        Dim AccTypes() As Object = {"IC-GRO", "FA_ACCU_DEPRE-GRO", "FA_DEPRE_EXP-GRO"}
                         ' COALESCE turns NULLs into empty strings so the Text assignments below
                         ' never receive DBNull. The LEFT JOIN keeps an account ID even when no
                         ' matching account name exists, leaving the name empty.
                         Dim DT_Data As DataTable = GetTable("ame_mt_acc_set T1 LEFT JOIN ame_mt_acc T2 ON T1.var_accid = T2.var_id", "COALESCE(T1.var_type,'') AS 'var_type',COALESCE(T1.var_subgroupid,'') AS 'var_subgroupid',COALESCE(T1.var_accid,'') AS 'var_accid', COALESCE(T2.var_name,'') AS 'var_name'", Nothing, _
                                                 New Object() {"T1.var_groupid", "=", T_ITE_GRO.Text.Trim(), "AND", _
-                                                "T1.var_type", "IN", dae}, Nothing, Nothing)
+                                                "T1.var_type", "IN", AccTypes}, Nothing, Nothing)
                         For Each dr As DataRow In DT_Data.Rows
                             ' If the group has several rows of the same type, the last row
                             ' returned wins.

@@ -86,7 +86,7 @@ Partial Public Class FA_ITE_FA
 
             ElseIf sender Is M_SAVE Then
                 Try
-                    Dim reID As String
+                    Dim StagingDir As String
                     Dim CLS As New SAVEFIELD
 
                     ' An empty Tag means the record has never been stored, so this is an insert.
@@ -213,23 +213,23 @@ Partial Public Class FA_ITE_FA
                     ' picked in this session.
                     If DirectoryExists(CLS.FPIC_MT) = True And UploadFile = True Then
                         '___________________MAIN PICTURE_______________________
-                        Dim zzChild As New SAVEFIELD.UPLOADFILE_IMG
-                        zzChild.CLS = CLS
-                        reID = Application.StartupPath & "\File\IMG\MT_ITE"
+                        Dim ImgUpload As New SAVEFIELD.UPLOADFILE_IMG
+                        ImgUpload.CLS = CLS
+                        StagingDir = Application.StartupPath & "\File\IMG\MT_ITE"
                         ' FPIC_ must take the root before "\MT_ITE" is appended on the next line.
-                        zzChild.FPIC_ = CLS.FPIC_MT
+                        ImgUpload.FPIC_ = CLS.FPIC_MT
                         CLS.FPIC_MT = CLS.FPIC_MT & "\MT_ITE"
-                        If DirectoryExists(reID) = True Then
+                        If DirectoryExists(StagingDir) = True Then
                             If Not DirectoryExists(CLS.FPIC_MT) Then
                                 My.Computer.FileSystem.CreateDirectory(CLS.FPIC_MT)
                             End If
                             ' The staging files are copied first, and then thumbnails are made
                             ' from the same files into the "thumb" folder created just before.
-                            My.Computer.FileSystem.GetFiles(reID).ToList.ForEach(AddressOf zzChild.SAVE_FILE_RUN)
+                            My.Computer.FileSystem.GetFiles(StagingDir).ToList.ForEach(AddressOf ImgUpload.SAVE_FILE_RUN)
                             If Not DirectoryExists(CLS.FPIC_MT & "\thumb") Then
                                 My.Computer.FileSystem.CreateDirectory(CLS.FPIC_MT & "\thumb")
                             End If
-                            My.Computer.FileSystem.GetFiles(reID).ToList.ForEach(AddressOf zzChild.SAVE_THUMB_RUN)
+                            My.Computer.FileSystem.GetFiles(StagingDir).ToList.ForEach(AddressOf ImgUpload.SAVE_THUMB_RUN)
                         End If
                     End If
                     ' When the form is shown as a dialog, Yes tells the caller that a record was
@@ -257,26 +257,26 @@ Partial Public Class FA_ITE_FA
                     DeleteTable("ame_mt_ite_pri", "var_id", "=", T_ID.Text.Trim)
                     DeleteTable("ame_mt_ite_pri_his", "var_id", "=", T_ID.Text.Trim)
 
-                    Dim CJP As String() = {"IC", "FA_ACCU_DEPRE", "FA_DEPRE_EXP"}
+                    Dim AccTypes As String() = {"IC", "FA_ACCU_DEPRE", "FA_DEPRE_EXP"}
                     ' Account settings store the item ID in var_groupid. Only the three listed
                     ' types are removed.
-                    DeleteTable("ame_mt_acc_set", "var_groupid", "=", T_ID.Text.Trim, "AND", "var_type", "IN", CJP)
+                    DeleteTable("ame_mt_acc_set", "var_groupid", "=", T_ID.Text.Trim, "AND", "var_type", "IN", AccTypes)
 
                     DeleteOptionFieldValue(FIELD_FORM.REG_ITEM, T_ID.Text.Trim)
 
                     '____________________INFO PICTURE_____________
-                    Dim reID, CLS As String
-                    CLS = GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0)
-                    If DirectoryExists(CLS & "\MT_ITE\" & T_ID.Text.Trim) Then
+                    Dim StagingDir, ImgPath As String
+                    ImgPath = GetTable("ame_sys_config", "COALESCE(var_name,'')", Nothing, {"var_id", "=", "IMG_PATH"}, Nothing, Nothing)(0)(0)
+                    If DirectoryExists(ImgPath & "\MT_ITE\" & T_ID.Text.Trim) Then
                         ' This removes the item's own picture folder on the shared image path,
                         ' with all its contents.
-                        My.Computer.FileSystem.DeleteDirectory(CLS & "\MT_ITE\" & T_ID.Text.Trim, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                        My.Computer.FileSystem.DeleteDirectory(ImgPath & "\MT_ITE\" & T_ID.Text.Trim, FileIO.DeleteDirectoryOption.DeleteAllContents)
                     End If
 
-                    reID = Application.StartupPath & "\File\IMG\MT_ITE"
-                    If DirectoryExists(reID) Then
+                    StagingDir = Application.StartupPath & "\File\IMG\MT_ITE"
+                    If DirectoryExists(StagingDir) Then
                         ' The whole local staging folder is emptied, not only this item's files.
-                        My.Computer.FileSystem.DeleteDirectory(reID, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                        My.Computer.FileSystem.DeleteDirectory(StagingDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
                     End If
 
                     MyLog(ModuleType.REG_ITEM, ActionType.DELETE, T_ID.Text.Trim)

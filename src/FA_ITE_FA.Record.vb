@@ -170,7 +170,7 @@ Partial Public Class FA_ITE_FA
             DGV5.DataSource = _Tab.Tables(5)
             ' There is one row per location, taken from the first stock row of that location. For
             ' example, three rows for A and two for B give two rows in DGV7.
-            Dim _tmp As List(Of DataRow) = _Tab.Tables(5).AsEnumerable().GroupBy(Function(item) item.Item("var_location").ToString).Select(Function(grp) grp.FirstOrDefault()).ToList
+            Dim _Locations As List(Of DataRow) = _Tab.Tables(5).AsEnumerable().GroupBy(Function(item) item.Item("var_location").ToString).Select(Function(grp) grp.FirstOrDefault()).ToList
 
             Dim _Style As New DataGridViewCellStyle
             _Style.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -191,15 +191,15 @@ Partial Public Class FA_ITE_FA
             DGV5.IsNumberDoubleIndex = _IsNumberDoubleIndex.ToArray
             DGV5.IsNumberDoubleFormatIndex = _IsNumberDoubleFormatIndex.ToArray
 
-            Dim _Tab_ As DataTable = New DataTable()
-            _Tab_.Columns.Add("Location Code", GetType(String))
-            _Tab_.Columns.Add("Qty on Hand", GetType(Double))
-            _Tab_.Columns.Add("Balance", GetType(Double))
-            _tmp.ForEach(Sub(dtr)
+            Dim _LocStock As DataTable = New DataTable()
+            _LocStock.Columns.Add("Location Code", GetType(String))
+            _LocStock.Columns.Add("Qty on Hand", GetType(Double))
+            _LocStock.Columns.Add("Balance", GetType(Double))
+            _Locations.ForEach(Sub(dtr)
                              ' A null quantity or balance shows as 0.
-                             _Tab_.Rows.Add(dtr.Item("var_location"), If(IsDBNull(dtr.Item("dou_qty_oh")), 0, dtr.Item("dou_qty_oh")), If(IsDBNull(dtr.Item("dou_balance")), 0, dtr.Item("dou_balance")))
+                             _LocStock.Rows.Add(dtr.Item("var_location"), If(IsDBNull(dtr.Item("dou_qty_oh")), 0, dtr.Item("dou_qty_oh")), If(IsDBNull(dtr.Item("dou_balance")), 0, dtr.Item("dou_balance")))
                          End Sub)
-            DGV7.DataSource = _Tab_
+            DGV7.DataSource = _LocStock
             ' Columns 1 and 2 are Qty on Hand and Balance, in the order they were added above.
             DGV7.Columns(1).HeaderCell.Style = _Style
             DGV7.Columns(1).DefaultCellStyle = _Style

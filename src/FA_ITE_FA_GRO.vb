@@ -85,22 +85,22 @@ Public Class FA_ITE_FA_GRO
         Prefix_Refresh(TryCast(sender, ComboBox))
     End Sub
     Sub Prefix()
-        Dim temp = GetProcedure("AME_PRO_SYS_PREFIX_CUSTOM").Tables(0)
-        C_PREFIX.DataSource = (From r In temp Where r("Type") = "MT-ITE").CopyToDataTable
+        Dim Prefixes = GetProcedure("AME_PRO_SYS_PREFIX_CUSTOM").Tables(0)
+        C_PREFIX.DataSource = (From r In Prefixes Where r("Type") = "MT-ITE").CopyToDataTable
         C_PREFIX.DisplayMember = "Format"
         C_PREFIX.ValueMember = "Module Id"
         ' Selects the user's default prefix for the MT-ITE type.
         C_PREFIX.SelectedValue = GetFunction("AME_FUN_PREFIX_CUSTOM_DEF", "P1", UID, "P2", "MT-ITE")
     End Sub
     Sub Prefix_Refresh(Cmb As ComboBox)
-        Dim temp = GetProcedure("AME_PRO_SYS_PREFIX_CUSTOM").Tables(0)
-        Dim Str As String = Cmb.Text.Trim
-        Cmb.DataSource = (From r In temp Where r("Type") = "MT-ITE").CopyToDataTable
+        Dim Prefixes = GetProcedure("AME_PRO_SYS_PREFIX_CUSTOM").Tables(0)
+        Dim CurText As String = Cmb.Text.Trim
+        Cmb.DataSource = (From r In Prefixes Where r("Type") = "MT-ITE").CopyToDataTable
         Cmb.DisplayMember = "Format"
         Cmb.ValueMember = "Module Id"
         ' Rebinding the DataSource changes the selection, so the text the user typed is put back
         ' afterwards.
-        Cmb.Text = Str
+        Cmb.Text = CurText
         Cmb.SelectAll()
     End Sub
 
@@ -130,8 +130,8 @@ Public Class FA_ITE_FA_GRO
                     Dir_Img = Dir_Img & "\1" & Path.GetExtension(Dlg.FileName)
                 End If
                 ' The target is whichever PictureBox opened the context menu, not P_PIC by name.
-                Dim S As PictureBox = DirectCast(DirectCast(DirectCast(sender, ToolStripMenuItem).Owner, ContextMenuStrip).SourceControl, PictureBox)
-                S.ImageLocation = Dir_Img
+                Dim Pic As PictureBox = DirectCast(DirectCast(DirectCast(sender, ToolStripMenuItem).Owner, ContextMenuStrip).SourceControl, PictureBox)
+                Pic.ImageLocation = Dir_Img
                 UploadFile = True
             End If
             Dlg.Dispose()
@@ -162,11 +162,11 @@ Public Class FA_ITE_FA_GRO
     ''' ImageLocation is Nothing.
     ''' </summary>
     Sub MyRemove_Click(sender As Object, e As EventArgs) Handles CTMS_REMOVE.Click
-        Dim S As PictureBox = DirectCast(DirectCast(DirectCast(sender, ToolStripMenuItem).Owner, ContextMenuStrip).SourceControl, PictureBox)
+        Dim Pic As PictureBox = DirectCast(DirectCast(DirectCast(sender, ToolStripMenuItem).Owner, ContextMenuStrip).SourceControl, PictureBox)
         Dim Dir_Img As String = Application.StartupPath & "\File\IMG\MT_ITE_GRO"
         If DirectoryExists(Dir_Img) Then My.Computer.FileSystem.DeleteDirectory(Dir_Img, FileIO.DeleteDirectoryOption.DeleteAllContents)
-        S.ImageLocation = Nothing
-        S.Image = Nothing
+        Pic.ImageLocation = Nothing
+        Pic.Image = Nothing
         UploadFile = False
     End Sub
 
@@ -248,8 +248,8 @@ Public Class FA_ITE_FA_GRO
             T_ID.Focus()
             ' Prefills the inventory account from the general settings row of Type "IC". Column 1
             ' holds the code and column 2 the name.
-            Dim temp = GetProcedure("AME_PRO_LOAD_MT_GEN_SET")
-            temp.Tables(0).Rows.Cast(Of DataRow).ToList.ForEach(Sub(r)
+            Dim GenSet = GetProcedure("AME_PRO_LOAD_MT_GEN_SET")
+            GenSet.Tables(0).Rows.Cast(Of DataRow).ToList.ForEach(Sub(r)
                                                                     Select Case r("Type")
                                                                         Case "IC"
                                                                             T_IC.Text = r(1)
@@ -295,20 +295,20 @@ Public Class FA_ITE_FA_GRO
                 End If
                 ' The picture is copied only after the database writes. An error here is reported,
                 ' but the group is already saved.
-                Dim SRC_DIR As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", , {"var_id", "=", "IMG_PATH"})(0)(0)
-                If DirectoryExists(SRC_DIR) And UploadFile Then
+                Dim DEST_DIR As String = GetTable("ame_sys_config", "COALESCE(var_name,'')", , {"var_id", "=", "IMG_PATH"})(0)(0)
+                If DirectoryExists(DEST_DIR) And UploadFile Then
                     Dim DIR_Img As String = Application.StartupPath & "\File\IMG\MT_ITE_GRO"
-                    Dim DIR_THUMB = SRC_DIR
-                    SRC_DIR &= "\MT_ITE_GRO"
+                    Dim DIR_ROOT = DEST_DIR
+                    DEST_DIR &= "\MT_ITE_GRO"
                     If DirectoryExists(DIR_Img) Then
-                        If Not DirectoryExists(SRC_DIR) Then My.Computer.FileSystem.CreateDirectory(SRC_DIR)
+                        If Not DirectoryExists(DEST_DIR) Then My.Computer.FileSystem.CreateDirectory(DEST_DIR)
                         ' The file is stored as IMG_PATH\MT_ITE_GRO\<code><ext>, matching the
                         ' var_img name written above.
-                        My.Computer.FileSystem.GetFiles(DIR_Img).ToList.ForEach(Sub(p) My.Computer.FileSystem.CopyFile(p, SRC_DIR & "\" & T_ID.Text.Trim & Path.GetExtension(p), True))
-                        If Not DirectoryExists(String.Concat(SRC_DIR, "\thumb")) Then My.Computer.FileSystem.CreateDirectory(String.Concat(SRC_DIR, "\thumb"))
+                        My.Computer.FileSystem.GetFiles(DIR_Img).ToList.ForEach(Sub(p) My.Computer.FileSystem.CopyFile(p, DEST_DIR & "\" & T_ID.Text.Trim & Path.GetExtension(p), True))
+                        If Not DirectoryExists(String.Concat(DEST_DIR, "\thumb")) Then My.Computer.FileSystem.CreateDirectory(String.Concat(DEST_DIR, "\thumb"))
                         ' A resized copy goes into the thumb subfolder under the same name, using
                         ' the watermark image from the IMG_PATH root.
-                        My.Computer.FileSystem.GetFiles(DIR_Img).ToList.ForEach(Sub(p) ResizeImage(p, String.Concat(SRC_DIR, "\thumb\", T_ID.Text.Trim, Path.GetExtension(p)), 500, DIR_THUMB & "\MimetixWaterMark.png"))
+                        My.Computer.FileSystem.GetFiles(DIR_Img).ToList.ForEach(Sub(p) ResizeImage(p, String.Concat(DEST_DIR, "\thumb\", T_ID.Text.Trim, Path.GetExtension(p)), 500, DIR_ROOT & "\MimetixWaterMark.png"))
                     End If
                 End If
             Catch ex As Exception
@@ -448,8 +448,8 @@ Public Class FA_ITE_FA_GRO
         Try
             If e.KeyChar = Chr(Keys.Enter) Then
                 IsEnter = True
-                Dim S As New SHOW
-                With S
+                Dim ListForm As New SHOW
+                With ListForm
                     .TopLevel = False
                     .Pro_TextBox = sender
                     .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
@@ -480,7 +480,7 @@ Public Class FA_ITE_FA_GRO
                         .Pro_Param.Add(T_ID.Text.Trim)
                         .Pro_Param.Add("FALSE")
                     End If
-                    Me.Controls.Add(S)
+                    Me.Controls.Add(ListForm)
                     .BringToFront()
                     .Show()
                     .DGV.Focus()
@@ -533,7 +533,7 @@ Public Class FA_ITE_FA_GRO
     ''' cell 0 and the name in cell 1.
     ''' </summary>
     Sub DoubleClick_KeyPress(sender As Object)
-        Dim A As Form = TryCast(Controls("SHOW"), Form)
+        Dim ListForm As Form = TryCast(Controls("SHOW"), Form)
         Dim DGV As CustomDataGridView = TryCast(sender, CustomDataGridView)
         If DGV.SelectedRows.Count > 0 Then
             With DGV.SelectedRows(0)
@@ -550,10 +550,10 @@ Public Class FA_ITE_FA_GRO
                     Case CTRL_KEYPRESS.T_ID
                         ARR_INDEX(OFFSET.MT_ITE_GRO) = INDEX_NUM("ame_mt_ite_gro_fa", .Cells(0).Value, "")
                         B_N.PerformClick()
-                        A.Close()
+                        ListForm.Close()
                 End Select
             End With
-            A.Close()
+            ListForm.Close()
         End If
     End Sub
 
@@ -573,17 +573,17 @@ Public Class FA_ITE_FA_GRO
             IsEnter = False
             Exit Sub
         End If
-        Dim temp = GetTable("ame_mt_acc", "COALESCE(var_id,'') AS 'var_id',COALESCE(var_name,'') AS 'var_name'", Nothing, {"var_id", "=", sender.Text.Trim}, Nothing, Nothing)
-        If temp.Rows.Count > 0 Then
+        Dim Acc = GetTable("ame_mt_acc", "COALESCE(var_id,'') AS 'var_id',COALESCE(var_name,'') AS 'var_name'", Nothing, {"var_id", "=", sender.Text.Trim}, Nothing, Nothing)
+        If Acc.Rows.Count > 0 Then
             If sender Is T_IC Then
-                T_IC.Text = temp(0)(0)
-                T_IC_NAME.Text = temp(0)(1)
+                T_IC.Text = Acc(0)(0)
+                T_IC_NAME.Text = Acc(0)(1)
             ElseIf sender Is T_AD Then
-                T_AD.Text = temp(0)(0)
-                T_AD_NAME.Text = temp(0)(1)
+                T_AD.Text = Acc(0)(0)
+                T_AD_NAME.Text = Acc(0)(1)
             ElseIf sender Is T_DE Then
-                T_DE.Text = temp(0)(0)
-                T_DE_NAME.Text = temp(0)(1)
+                T_DE.Text = Acc(0)(0)
+                T_DE_NAME.Text = Acc(0)(1)
             End If
         Else
             If sender Is T_IC Then
@@ -633,8 +633,8 @@ Public Class FA_ITE_FA_GRO
         ClearCtrl(New Control() {T_IC, T_IC_NAME, T_AD, T_AD_NAME, T_DE, T_DE_NAME}, True)
         ' A link type with no matching account still appears, with an empty name, because of the
         ' LEFT JOIN.
-        Dim temp = GetTable("ame_mt_acc_set T1 LEFT JOIN ame_mt_acc T2 ON T1.var_accid = T2.var_id", "COALESCE(T1.var_type,'') AS 'var_type',COALESCE(T1.var_subgroupid,'') AS 'var_subgroupid',COALESCE(T1.var_accid,'') AS 'var_accid', COALESCE(T2.var_name,'') AS 'var_name'", Nothing, {"T1.var_groupid", "=", T_ID.Text.Trim}, Nothing, Nothing)
-        For Each R As DataRow In temp.Rows
+        Dim Links = GetTable("ame_mt_acc_set T1 LEFT JOIN ame_mt_acc T2 ON T1.var_accid = T2.var_id", "COALESCE(T1.var_type,'') AS 'var_type',COALESCE(T1.var_subgroupid,'') AS 'var_subgroupid',COALESCE(T1.var_accid,'') AS 'var_accid', COALESCE(T2.var_name,'') AS 'var_name'", Nothing, {"T1.var_groupid", "=", T_ID.Text.Trim}, Nothing, Nothing)
+        For Each R As DataRow In Links.Rows
             Select Case R("var_type")
                 Case "IC-GRO"
                     T_IC.Text = R("var_accid")

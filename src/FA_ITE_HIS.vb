@@ -9,8 +9,8 @@ Public Class FA_ITE_HIS
     Sub Load_Press()
         Try
             ' Table 0 holds the grid rows and table 1 the asset header row.
-            Dim _Dt As DataSet = GetProcedure("AME_PRO_LOAD_DETAIL", "P1", "FA", "P2", "JE_HIS", "P3", Params(0))
-            DGV1.DataSource = _Dt.Tables(0)
+            Dim _Ds As DataSet = GetProcedure("AME_PRO_LOAD_DETAIL", "P1", "FA", "P2", "JE_HIS", "P3", Params(0))
+            DGV1.DataSource = _Ds.Tables(0)
             Dim CSNumber As DataGridViewCellStyle = New DataGridViewCellStyle
             CSNumber.Alignment = DataGridViewContentAlignment.MiddleRight
 
@@ -28,12 +28,12 @@ Public Class FA_ITE_HIS
                                                                         End Select
                                                                     End Sub)
             DGV1.AutoResizeColumns()
-            If _Dt.Tables(1).Rows.Count > 0 Then
-                L_1.Text = _Dt.Tables(1)(0)("var_id")
-                L_2.Text = _Dt.Tables(1)(0)("dat_beg")
-                L_3.Text = ToDoubleFormat(_Dt.Tables(1)(0)("dou_cost"), Params(1))
-                L_4.Text = _Dt.Tables(1)(0)("var_meth")
-                L_5.Text = _Dt.Tables(1)(0)("var_life")
+            If _Ds.Tables(1).Rows.Count > 0 Then
+                L_1.Text = _Ds.Tables(1)(0)("var_id")
+                L_2.Text = _Ds.Tables(1)(0)("dat_beg")
+                L_3.Text = ToDoubleFormat(_Ds.Tables(1)(0)("dou_cost"), Params(1))
+                L_4.Text = _Ds.Tables(1)(0)("var_meth")
+                L_5.Text = _Ds.Tables(1)(0)("var_life")
             Else
                 ' With no header row, the labels are cleared so they show no asset.
                 ClearCtrl(New Control() {L_1, L_2, L_3, L_4, L_5}, False)
@@ -42,7 +42,7 @@ Public Class FA_ITE_HIS
             Loading_Message(MSG_TYPE.ERR, MSG_KEY.DIDNOT_LOADED_SUCCESSFUL, ex.Message)
         End Try
     End Sub
-    Public Sub AP_PY_APP_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Public Sub FA_ITE_HIS_Load(sender As Object, e As EventArgs) Handles Me.Load
         MyIcon(Me)
         Me.Top = 0
         Load_Press()

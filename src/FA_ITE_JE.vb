@@ -62,12 +62,12 @@ Partial Public Class FA_ITE_JE
             DGV1.Columns(0).HeaderText = ""
 
             DGV1.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c)
-                                                                        Dim inttype As Type = c.ValueType
-                                                                        If inttype Is GetType(Boolean) Then
+                                                                        Dim ColType As Type = c.ValueType
+                                                                        If ColType Is GetType(Boolean) Then
                                                                             c.ReadOnly = False
                                                                             c.Width = 50
-                                                                        ElseIf inttype Is GetType(Double) _
-                                                                         OrElse inttype Is GetType(Decimal) Then
+                                                                        ElseIf ColType Is GetType(Double) _
+                                                                         OrElse ColType Is GetType(Decimal) Then
                                                                             ' The decimal count sets the display format. For
                                                                             ' example, 2 gives "N2", so 1234.5 shows as
                                                                             ' 1,234.50.
@@ -95,12 +95,12 @@ Partial Public Class FA_ITE_JE
             DGV2.Columns(0).HeaderText = ""
 
             DGV2.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c)
-                                                                        Dim inttype As Type = c.ValueType
-                                                                        If inttype Is GetType(Boolean) Then
+                                                                        Dim ColType As Type = c.ValueType
+                                                                        If ColType Is GetType(Boolean) Then
                                                                             c.ReadOnly = False
                                                                             c.Width = 50
-                                                                        ElseIf inttype Is GetType(Double) _
-                                                                         OrElse inttype Is GetType(Decimal) Then
+                                                                        ElseIf ColType Is GetType(Double) _
+                                                                         OrElse ColType Is GetType(Decimal) Then
 
 
                                                                             c.DefaultCellStyle.Format = "N" & A_DEC_AMT_FUN
@@ -120,9 +120,9 @@ Partial Public Class FA_ITE_JE
 
             DGV3.DataSource = DS.Tables(2)
             DGV3.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c)
-                                                                        Dim inttype As Type = c.ValueType
-                                                                        If inttype Is GetType(Double) _
-                                                                         OrElse inttype Is GetType(Decimal) Then
+                                                                        Dim ColType As Type = c.ValueType
+                                                                        If ColType Is GetType(Double) _
+                                                                         OrElse ColType Is GetType(Decimal) Then
 
 
                                                                             c.DefaultCellStyle.Format = "N" & A_DEC_AMT_FUN
@@ -140,9 +140,9 @@ Partial Public Class FA_ITE_JE
                                                                     End Sub)
             DGV4.DataSource = DS.Tables(3)
             DGV4.Columns.Cast(Of DataGridViewColumn).ToList.ForEach(Sub(c)
-                                                                        Dim inttype As Type = c.ValueType
-                                                                        If inttype Is GetType(Double) _
-                                                                         OrElse inttype Is GetType(Decimal) Then
+                                                                        Dim ColType As Type = c.ValueType
+                                                                        If ColType Is GetType(Double) _
+                                                                         OrElse ColType Is GetType(Decimal) Then
 
 
                                                                             c.DefaultCellStyle.Format = "N" & A_DEC_AMT_FUN
@@ -240,9 +240,9 @@ Partial Public Class FA_ITE_JE
 
                 ' The header box is checked only when every row is ticked. An empty grid gives 0 =
                 ' 0 and is shown as checked. Both grids must have an "Item Group ID" column.
-                Dim lstChk As Integer = (From r As DataGridViewRow In dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = True) Select NullOK(r.Cells("Item Group ID").Value).ToUpper).Count
+                Dim CheckedCount As Integer = (From r As DataGridViewRow In dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = True) Select NullOK(r.Cells("Item Group ID").Value).ToUpper).Count
 
-                If lstChk = dgv.RowCount Then
+                If CheckedCount = dgv.RowCount Then
                     chk.Checked = True
                 Else
                     chk.Checked = False
