@@ -2,7 +2,7 @@ Imports Xunit
 Imports CustomClass
 Imports Lib6
 
-''' <summary>The Fixed Asset window (FA_ITE_FA) from the main window: jobs FA1-FA9, FA13, FA16-FA18.</summary>
+''' <summary>The Fixed Asset window (FA_ITE_FA) from the main window.</summary>
 Public Class AssetTests
     Inherits WindowTest
 

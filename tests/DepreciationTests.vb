@@ -13,7 +13,7 @@ Public Module AssetData
     End Function
 End Module
 
-''' <summary>Asset Listing, Setup Depreciation, the projection and the history (issue 7).</summary>
+''' <summary>Asset Listing, Setup Depreciation, the projection and the history.</summary>
 Public Class DepreciationTests
     Inherits WindowTest
 

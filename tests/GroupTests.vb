@@ -1,7 +1,7 @@
 Imports Xunit
 Imports CustomClass
 
-''' <summary>The Asset Group window (GR1-GR7 and the picture of GR8), opened from the main window.</summary>
+''' <summary>The Asset Group window and its picture, opened from the main window.</summary>
 Public Class GroupTests
     Inherits WindowTest
 

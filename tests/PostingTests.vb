@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>Post to Journal Entry (issue 8): groups G1 (A1 100, A2 50 a month) and G2 (A3 30), January and February 2024.</summary>
+''' <summary>Post to Journal Entry: groups G1 (A1 100, A2 50 a month) and G2 (A3 30), January and February 2024.</summary>
 Public Class PostingTests
     Inherits WindowTest
 
