@@ -13,20 +13,20 @@ Partial Public Class FA_ITE_FA
             IsEnter = False
             Exit Sub
         End If
-        Dim VAR As DataTable
+        Dim Acc As DataTable
         ' The lookup matches the trimmed box text exactly. COALESCE turns null columns into empty
         ' strings, so column 0 (id) and column 1 (name) can go straight into text boxes.
-        VAR = GetTable("ame_mt_acc", "COALESCE(var_id,'') AS 'var_id',COALESCE(var_name,'') AS 'var_name'", Nothing, {"var_id", "=", sender.Text.Trim}, Nothing, Nothing)
-        If VAR.Rows.Count > 0 Then
+        Acc = GetTable("ame_mt_acc", "COALESCE(var_id,'') AS 'var_id',COALESCE(var_name,'') AS 'var_name'", Nothing, {"var_id", "=", sender.Text.Trim}, Nothing, Nothing)
+        If Acc.Rows.Count > 0 Then
             If sender Is T_IC Then
-                T_IC.Text = VAR(0)(0)
-                T_IC_NAME.Text = VAR(0)(1)
+                T_IC.Text = Acc(0)(0)
+                T_IC_NAME.Text = Acc(0)(1)
             ElseIf sender Is T_AD Then
-                T_AD.Text = VAR(0)(0)
-                T_AD_NAME.Text = VAR(0)(1)
+                T_AD.Text = Acc(0)(0)
+                T_AD_NAME.Text = Acc(0)(1)
             ElseIf sender Is T_DE Then
-                T_DE.Text = VAR(0)(0)
-                T_DE_NAME.Text = VAR(0)(1)
+                T_DE.Text = Acc(0)(0)
+                T_DE_NAME.Text = Acc(0)(1)
             End If
         Else
             If sender Is T_IC Then
@@ -136,19 +136,19 @@ Partial Public Class FA_ITE_FA
     ''' 11. This runs on both mouse down and mouse up.
     ''' </summary>
     Public Sub MouseUpAndDown(sender As Object, e As MouseEventArgs) Handles C_LIST1.MouseUp, C_LIST1.MouseDown, C_LIST2.MouseUp, C_LIST2.MouseDown
-        Dim BEGIN As Integer
+        Dim LAST_ITEM As Integer
         If sender Is C_LIST1 Then
-            BEGIN = 14
+            LAST_ITEM = 14
         Else
-            BEGIN = 11
+            LAST_ITEM = 11
         End If
         If sender.SelectedIndex = 0 Then
             If sender.GetItemChecked(0) = True Then
-                For J = 1 To BEGIN
+                For J = 1 To LAST_ITEM
                     sender.SetItemChecked(J, True)
                 Next
             Else
-                For J = 1 To BEGIN
+                For J = 1 To LAST_ITEM
                     sender.SetItemChecked(J, False)
                 Next
             End If
@@ -159,7 +159,7 @@ Partial Public Class FA_ITE_FA
             If sender.GetItemChecked(0) = True Then
                 COUNT -= 1
             End If
-            If COUNT = BEGIN Then
+            If COUNT = LAST_ITEM Then
                 sender.SetItemChecked(0, True)
             Else
                 sender.SetItemChecked(0, False)
