@@ -3,10 +3,6 @@ Imports CustomClass.CustomModule
 Partial Public Class FA_ITE_FA
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Values run from 0 in declaration order, so inserting or reordering members shifts every
-    ''' later value.
-    ''' </summary>
     Enum CTRL_KEYPRESS
         T_ID
         T_PRI_COD
